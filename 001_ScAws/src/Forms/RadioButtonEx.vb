@@ -1,0 +1,12 @@
+Option Strict On
+Option Explicit On
+
+Namespace Forms
+    ''' <summary>
+    ''' デフォルトのイニシャライズコーディング規約に従いたい場合は以下の通り初期化してください。<para/>
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Class RadioButtonEx
+        Inherits DravaLia.Forms.RadioButtonExBase
+    End Class
+End Namespace

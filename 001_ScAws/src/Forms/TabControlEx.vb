@@ -1,0 +1,12 @@
+Option Strict On
+Option Explicit On
+
+Namespace Forms
+    ''' <summary>
+    ''' タブコントロール
+    ''' </summary>
+    Public Class TabControlEx
+        Inherits TabControl
+
+    End Class
+End Namespace
