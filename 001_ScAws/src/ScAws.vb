@@ -191,7 +191,7 @@ Public Class ScAws
         ' Reached only when no branch exited early; a file list always counts as success.
         Me._returnValue = "0"
 
-        MsgBox("AWS送受信処理が終了しました。", vbInformation, vbOKOnly)
+        MsgBox("AWS送受信処理が終了しました。", vbInformation Or vbOKOnly)
 
     End Sub
 

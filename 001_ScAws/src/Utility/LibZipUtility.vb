@@ -75,7 +75,7 @@ Public Class LibZipUtility
     ''' <remarks></remarks>
     Public Sub extractZip(ByVal strZipFilePath As String, ByVal strExtFolderPath As String)
         ' Reading with the same Shift_JIS encoding keeps Japanese names readable on extract.
-        Using zip As ZipFile = ZipFile.Read(strZipFilePath, myEncode)
+        Using zip As ZipFile = ZipFile.Read(strZipFilePath, New ReadOptions With {.Encoding = myEncode})
             AddHandler zip.ExtractProgress, AddressOf zip_ExtractProgress
             '既存のファイルが存在する場合は上書きする
             zip.ExtractExistingFile = ExtractExistingFileAction.OverwriteSilently
