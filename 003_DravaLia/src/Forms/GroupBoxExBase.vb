@@ -1,0 +1,6 @@
+Namespace Forms
+    <ToolboxBitmap(GetType(GroupBox))>
+    Public Class GroupBoxExBase
+        Inherits GroupBox
+    End Class
+End Namespace
