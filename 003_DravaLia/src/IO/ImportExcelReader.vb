@@ -53,7 +53,7 @@ Public Class ImportExcelReader(Of readEntity As ImportDataExcelEntityBase)
 
         Try
             ' Excel is created late-bound by ProgID, so Excel must be installed on the machine.
-            _excelApplication = Activator.CreateInstance(Type.GetTypeFromProgID("Excel.Application"))
+            _excelApplication = CreateObject("Excel.Application")
             _excelWorkbooks = _excelApplication.Workbooks
             _excelWorkbook = _excelWorkbooks.Open(fpath)
             _excelWorksheets = _excelWorkbook.Worksheets
@@ -71,7 +71,7 @@ Public Class ImportExcelReader(Of readEntity As ImportDataExcelEntityBase)
         Dim listWorksheetNames As New List(Of String)
 
         Try
-            _excelApplication = Activator.CreateInstance(Type.GetTypeFromProgID("Excel.Application"))
+            _excelApplication = CreateObject("Excel.Application")
             _excelWorkbooks = _excelApplication.Workbooks
             _excelWorkbook = _excelWorkbooks.Open(fpath)
             _excelWorksheets = _excelWorkbook.Worksheets
