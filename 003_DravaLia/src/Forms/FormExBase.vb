@@ -141,6 +141,11 @@ Namespace Forms
                     SharedControl.LinkEnabledExcute(ctl, lc.LinkControl)
                 End If
 
+                ' LoadParentが設定されたラベルはそのコンテナへ移す
+                If TypeOf ctl Is LabelExBase AndAlso DirectCast(ctl, LabelExBase).LoadParent IsNot Nothing Then
+                    ctl.Parent = DirectCast(ctl, LabelExBase).LoadParent
+                End If
+
                 ' 検索アイコン付きラベルは同じコンテナ内の検索コントロールと連携
                 If TypeOf ctl Is LabelExBase AndAlso DirectCast(ctl, LabelExBase).ShowSearchIcon Then
                     Dim lbl As LabelExBase = DirectCast(ctl, LabelExBase)
