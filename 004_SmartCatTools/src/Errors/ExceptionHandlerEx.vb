@@ -31,7 +31,7 @@ Public Class ExceptionHandlerEx
                     Dim sb As New System.Text.StringBuilder
                     sb.AppendLine("データベース接続がありません。")
                     sb.AppendLine("システムを再起動してください。")
-                    Norroto.Scat.Core.Forms.MessageBoxExBase.ShowError(sb.ToString())
+                    DravaLia.Forms.MessageBoxExBase.ShowError(sb.ToString())
                 End If
                 ' The program exits with code 1 whether or not the message was shown in silent
                 ' mode.

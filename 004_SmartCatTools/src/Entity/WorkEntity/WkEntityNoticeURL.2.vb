@@ -2,7 +2,7 @@ Namespace Entity.WorkEntity
 ''' <summary>
 ''' One notice source: a default URL, its list of notice URLs, and its own request timeout.
 ''' </summary>
-Public Class WkEntityNoticeURL
+Partial Public Class WkEntityNoticeURL
 
     Private _urlhistory_defaulturl As String
     ''' <summary>

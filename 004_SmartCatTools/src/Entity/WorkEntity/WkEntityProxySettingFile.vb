@@ -3,6 +3,11 @@ Imports SmartCatTools.Utility
 Namespace Entity.WorkEntity
 Public Class WkEntityProxySettingFile
 
+    ''' <summary>プロキシ認証種別（Basic：アプリケーションで保有する認証情報を利用）</summary>
+    Public Enum eProxyAuthType As Integer
+        Basic = Consts.Status.ProxyAuthType.Application
+    End Enum
+
     Private _proxyAuthType As Integer
 
     Public Property ProxyAuthType() As Integer
