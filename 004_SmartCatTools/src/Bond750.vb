@@ -451,7 +451,7 @@ Public Class Bond750
 					' Nothing as equal to "".
 					Using frm As Bond750S01 = New Bond750S01()
 						frm.StartPosition = FormStartPosition.CenterParent
-						frm.Naiyo = selectedData.Title
+						frm.Naiyo = selectedData.ShowTitle
 						frm.ShowDialog(Me)
 					End Using
 
