@@ -3,14 +3,13 @@ Imports System.IO
 Imports System.IO.Compression
 Imports System.Security.Cryptography
 Imports System.Text
-Imports Sc_Aws.Utility
+Imports AwsDownLoadUtility = Sc_Aws.Utility.AwsDownLoadUtility
 Imports SmartCatTools.Def
 Imports SmartCatTools.Entity.BoundaryEntity
 Imports SmartCatTools.Entity.DatabaseEntity
 Imports SmartCatTools.Entity.WorkEntity
 Imports SmartCatTools.Forms
 Imports SmartCatTools.Manager.DatabaseEntityManager
-Imports SmartCatTools.My
 Imports SmartCatTools.Utility
 Imports DravaLia.DataAccess
 Imports DravaLia.EnumType

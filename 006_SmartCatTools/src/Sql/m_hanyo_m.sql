@@ -1,0 +1,42 @@
+-- 汎用マスタ（バージョンアップで使う行）。列の順序は MHanyoMDbManagerBase.ColIndex と同じ（Select * を位置で読みます）。
+CREATE TABLE m_hanyo_m (
+  hanyo_code varchar(64) NOT NULL,
+  hanyo_key numeric NOT NULL,
+  add_date_time varchar(19),
+  upd_date_time varchar(19),
+  key1_char varchar(256),
+  key2_char varchar(256),
+  key3_char varchar(256),
+  key1_number numeric,
+  key2_number numeric,
+  key3_number numeric,
+  naiyo1_char varchar(1000),
+  naiyo2_char varchar(1000),
+  naiyo3_char varchar(1000),
+  naiyo4_char varchar(1000),
+  naiyo5_char varchar(1000),
+  naiyo1_number numeric,
+  naiyo2_number numeric,
+  naiyo3_number numeric,
+  naiyo4_number numeric,
+  naiyo5_number numeric,
+  naiyo1_float numeric,
+  naiyo2_float numeric,
+  naiyo3_float numeric,
+  naiyo4_float numeric,
+  naiyo5_float numeric,
+  naiyo1_kbn varchar(10),
+  naiyo2_kbn varchar(10),
+  naiyo3_kbn varchar(10),
+  naiyo4_kbn varchar(10),
+  naiyo5_kbn varchar(10),
+  PRIMARY KEY (hanyo_code, hanyo_key)
+);
+-- サーバーのバージョン（key1_char '1'、内容１：バージョン、内容２：リリース番号）。端末の行（key1_char '2'、key2_char 端末名）は起動時に追加されます。
+INSERT INTO m_hanyo_m (hanyo_code, hanyo_key, key1_char, naiyo1_char, naiyo2_char) VALUES ('VERUP_SYS_VERSION', 1, '1', '4.3.0', '100');
+-- サーバーのバージョンアップの排他用レコード
+INSERT INTO m_hanyo_m (hanyo_code, hanyo_key) VALUES ('VERUP_LOCK_REC', 1);
+-- 「N日後に表示する」の日数、標準版以外の利用(1:可)、サポート管理番号（初期値 Sc_0000 のままでは起動できません）
+INSERT INTO m_hanyo_m (hanyo_code, hanyo_key, naiyo1_char) VALUES ('VERUP_NEXT_DAYS', 1, '7');
+INSERT INTO m_hanyo_m (hanyo_code, hanyo_key, naiyo1_char) VALUES ('VERUP_USE_CUSTOMIEZE', 1, '0');
+INSERT INTO m_hanyo_m (hanyo_code, hanyo_key, naiyo1_char) VALUES ('SUPPORT_KANRI_BANGO', 1, 'Sc_0000');
