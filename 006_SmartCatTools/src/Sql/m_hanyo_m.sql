@@ -1,4 +1,5 @@
 -- 汎用マスタ（バージョンアップで使う行）。列の順序は MHanyoMDbManagerBase.ColIndex と同じ（Select * を位置で読みます）。
+-- キーの数値は NULL を読めない（ItemDec）ため既定値 0。
 CREATE TABLE m_hanyo_m (
   hanyo_code varchar(64) NOT NULL,
   hanyo_key numeric NOT NULL,
@@ -7,9 +8,9 @@ CREATE TABLE m_hanyo_m (
   key1_char varchar(256),
   key2_char varchar(256),
   key3_char varchar(256),
-  key1_number numeric,
-  key2_number numeric,
-  key3_number numeric,
+  key1_number numeric NOT NULL DEFAULT 0,
+  key2_number numeric NOT NULL DEFAULT 0,
+  key3_number numeric NOT NULL DEFAULT 0,
   naiyo1_char varchar(1000),
   naiyo2_char varchar(1000),
   naiyo3_char varchar(1000),
