@@ -65,11 +65,13 @@ Public Class Bond803Bkup
                 chmod(pgpassPath, &H180UI)
             End If
 
+            '"\" で組み立てたパスを区切り文字に揃えて渡します（Windows 以外で pg_dump が読めるように）
+            Dim dumpPath As String = Path.Combine(ExportPath, FileNameDump).Replace("\"c, Path.DirectorySeparatorChar)
             Dim startInfo As New ProcessStartInfo With {
                 .FileName = If(File.Exists(Postgres.PATH_PG_DUMP), Postgres.PATH_PG_DUMP, Postgres.EXEC_PG_DUMP),
                 .Arguments = String.Format("-w -v -Fc -h {0} -p {1} -U {2} -f ""{3}"" {4}",
                                            SharedInfo.DbAddress, SharedInfo.DbPort, SharedInfo.DbUserName,
-                                           Path.Combine(ExportPath, FileNameDump), SharedInfo.DbName),
+                                           dumpPath, SharedInfo.DbName),
                 .UseShellExecute = False,
                 .CreateNoWindow = True,
                 .RedirectStandardError = True
