@@ -174,7 +174,7 @@ Friend Module MainModule
                 myDb.SqlLogFileName = logFileName.Replace(".log", "") & "-SQL.log"
                 myDb.SqlLogFilePath = logFolder
                 myDb.SqlLogExportMode = SqlLogExportModeList.SqlLogExportCombine
-                MessageBoxExBase.ShowWarning("現在のログ出力レベルは『Debug』です。")
+                If showMsg Then MessageBoxExBase.ShowWarning("現在のログ出力レベルは『Debug』です。")
 
             Else
                 myDb.SqlLogExportMode = SqlLogExportModeList.SqlLogExportNone

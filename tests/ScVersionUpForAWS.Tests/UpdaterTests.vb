@@ -61,6 +61,10 @@ Public Class UpdaterTests
         Dim out As List(Of String) = Nothing
         Assert.Equal(-1, Run("MODE=X", Nothing, out))
         Assert.Equal(1, Run("BATCH=VERCHK", Nothing, out))
+        ' at log level 0 (Debug) a batch run shows no box either
+        Dim logConfig = Path.Combine(Bin, "LogWriter.Config.xml")
+        File.WriteAllText(logConfig, File.ReadAllText(logConfig).Replace("<LogOutputLevel>1<", "<LogOutputLevel>0<"))
+        Assert.Equal(1, Run("BATCH=VERCHK", Nothing, out))
         ' AUTO with a pending update shows the window
         Assert.Equal(0, Run("BATCH=AUTO", "ShowAndExit", out))
         Assert.Equal("110,120", Seen(out, "dgvReleaseList"))
