@@ -625,6 +625,8 @@ Namespace DataAccess
             None = 0
             ImmediateWindow = 1
             FileAppend = 2
+            SqlLogExportNone = None
+            SqlLogExportCombine = FileAppend
         End Enum
 
         ''' <summary>

@@ -22,7 +22,7 @@ Public Class ButtonExBase
     , DesignerSerializationVisibility(DesignerSerializationVisibility.Content) _
     , Description("他のコントロールのEnabledやVisibleなどの連動情報を設定します。") _
     , Category("Extend - 動作")>
-    Public ReadOnly Property LinkControl() As List(Of LinkControlSetteing)
+    Public ReadOnly Property LinkControl() As List(Of LinkControlSetteing) Implements ILinkControl.LinkControl
         Get
             ' The list is read-only and serialized as Content, so the designer adds items to this
             ' instance instead of assigning a new list.
@@ -65,7 +65,7 @@ Public Class ButtonExBase
     Public Overloads Property Visible As Boolean
         Set(value As Boolean)
             MyBase.Visible = value
-            OnEnabledAnyChanged(New System.EventArgs)
+            OnVisibleAnyChanged(New System.EventArgs)
         End Set
         Get
             Return MyBase.Visible
@@ -241,6 +241,11 @@ Public Class ButtonExBase
         None
         DispForNewJobIsMain
         DispForMainJobIsMain
+        ' Names the parts use: [True] and the others show the window driven from Click.
+        Necessary = DispForNewJobIsMain
+        Show = DispForNewJobIsMain
+        [True] = DispForNewJobIsMain
+        [False] = None
     End Enum
     Dim _showWaitWindow As ShowWaitWindowList = ShowWaitWindowList.None
     <Browsable(True) _

@@ -7,7 +7,6 @@ Imports DravaLia.Errors
 Imports DravaLia.Intfs
 Imports DravaLia.EnumType
 Imports DravaLia.Exceptions
-Imports System.Windows.Forms
 
 Namespace Forms
     ''' <summary>
@@ -81,6 +80,10 @@ Namespace Forms
             MustInputText = 2
             ''' <summary>先頭アイテムを未選択アイテムとして扱う</summary>
             TopIndexError = 3
+            ''' <summary>MustSelectIndexと同じ</summary>
+            Must = MustSelectIndex
+            ''' <summary>チェックを行わない</summary>
+            FreeInput = None
         End Enum
 
         ''' <summary>自動変換を行う情報のタイプ</summary>
@@ -172,7 +175,7 @@ Namespace Forms
         <ComponentModel.Description("入力関連のコントロール全般での共通設定を行います。")> _
         <ComponentModel.DesignerSerializationVisibilityAttribute(ComponentModel.DesignerSerializationVisibility.Content)> _
         <ComponentModel.Category("Extend - 動作")> _
-        Public ReadOnly Property ControlSetting() As InputControlSetting
+        Public ReadOnly Property ControlSetting() As InputControlSetting Implements IInputControl.ControlSetting
             Get
                 Return _myControlSetting
             End Get
@@ -300,7 +303,7 @@ Namespace Forms
         <ComponentModel.DefaultValue(True)> _
         <ComponentModel.Description("TABキーを独自に制御する場合はTrueを設定します。Trueの場合には、フォーカス移動などEnterキーと同様の振る舞いを行います。")> _
         <ComponentModel.Category("Extend - 動作")> _
-        Public Overridable Property IsControlTabKey() As Boolean
+        Public Overridable Property IsControlTabKey() As Boolean Implements IInputControl.IsControlTabKey
             Get
                 Return _isControlTabKey
             End Get
@@ -315,7 +318,7 @@ Namespace Forms
         <ComponentModel.DefaultValue(True)> _
         <ComponentModel.Description("Validateイベントを使用してEnterキーが押された場合にエラーチェックを同様に実行する場合はTrueを設定します。")> _
         <ComponentModel.Category("Extend - 動作")> _
-        Public Overridable Property IsErrorCheckValidate() As Boolean
+        Public Overridable Property IsErrorCheckValidate() As Boolean Implements IInputControl.IsErrorCheckValidate
             Get
                 Return _isErrorCheckValidate
             End Get
@@ -414,7 +417,7 @@ Namespace Forms
         <ComponentModel.DesignerSerializationVisibilityAttribute(ComponentModel.DesignerSerializationVisibility.Content)> _
         <ComponentModel.Description("コントロール独自でエラープロバイダの表示方法を指定する場合に設定する内容です。")> _
         <ComponentModel.Category("Extend - エラーチェック")> _
-        Public ReadOnly Property ErrorProviderSetting() As InputErrorProviderSetting
+        Public ReadOnly Property ErrorProviderSetting() As InputErrorProviderSetting Implements IInputError.ErrorProviderSetting
             Get
                 Return _errorProviderSetting
             End Get
@@ -651,7 +654,7 @@ Namespace Forms
         <ComponentModel.DefaultValue(False)> _
         <ComponentModel.Description("簡易検索実行時コンボのデータソースをそのまま検索に使用する場合に先頭アイテムを除外するかを取得／設定します。先頭に[ すべて ]など検索に不要なものを挿入している場合に使用します。")> _
         <ComponentModel.Category("Extend - 検索")> _
-        Public Property SearchDsRemoveTop() As Boolean Implements IControlSearch.SearchDsRemoveTop
+        Public Property SearchDsRemoveTop() As Boolean
             Get
                 Return _searchDsRemoveTop
             End Get
@@ -861,7 +864,7 @@ Namespace Forms
         End Sub
 
         ''' <inheritdoc/>
-        Public Function IsValueMember(key As Object) As Boolean Implements IControlSearch.IsValueMember
+        Public Function IsValueMember(key As Object) As Boolean
             ' Keys compare by object equality, so a String key never matches an Integer value
             ' member. With no map, every key is reported as absent.
             If (_findIndexValueMember Is Nothing) Then
@@ -871,7 +874,7 @@ Namespace Forms
         End Function
 
         ''' <inheritdoc/>
-        Public Function GetValueMemberIndex(key As Object) As Integer Implements IControlSearch.GetValueMemberIndex
+        Public Function GetValueMemberIndex(key As Object) As Integer
             If (IsValueMember(key) = False) Then
                 Return -1
             End If
@@ -879,7 +882,7 @@ Namespace Forms
         End Function
 
         ''' <inheritdoc/>
-        Public Function GetValueMemberItem(key As Object) As Object Implements IControlSearch.GetValueMemberItem
+        Public Function GetValueMemberItem(key As Object) As Object
             If (IsValueMember(key) = False) Then
                 Return Nothing
             End If
@@ -887,7 +890,7 @@ Namespace Forms
         End Function
 
         ''' <inheritdoc/>
-        Public Function GetValueMemberDisplayMember(key As Object) As String Implements IControlSearch.GetValueMemberDisplayMember
+        Public Function GetValueMemberDisplayMember(key As Object) As String
             If (IsValueMember(key) = False) Then
                 Return ""
             End If

@@ -224,7 +224,7 @@ Namespace Forms
         ''' </summary>
         <Browsable(False), _
          Category("Extend - 動作")> _
-        Public Overridable ReadOnly Property IsNowControlClear As Boolean Implements IControlClear.IsNowControlClear
+        Public Overridable ReadOnly Property IsNowControlClear As Boolean
             Get
                 ' There is no setter, so this flag only changes from inside the class while a
                 ' clear is running.

@@ -6,6 +6,7 @@ Imports System.Windows.Forms
 Imports System.ComponentModel
 Imports DravaLia.Errors
 Imports DravaLia.Intfs
+Imports RunErrorCheckType = DravaLia.EnumType.ControlErrorCheckMode
 
 Namespace Forms
 

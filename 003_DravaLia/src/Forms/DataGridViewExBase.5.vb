@@ -5,6 +5,7 @@ Imports DravaLia.Intfs
 Imports DravaLia.Utility.SharedString
 Imports DravaLia.Utility.SharedControl
 Imports DravaLia.Forms.DataGridViewColumn
+Imports ControlSearchMode = DravaLia.EnumType.ControlSearchModeList
 
 Namespace Forms
 Partial Public Class DataGridViewExBase

@@ -2,6 +2,7 @@ Imports DravaLia.Intfs
 Imports DravaLia.Errors
 Imports DravaLia.Forms.DataGridViewColumn
 Imports DravaLia.Utility
+Imports ControlSearchMode = DravaLia.EnumType.ControlSearchModeList
 
 Namespace Forms
 Partial Public Class DataGridViewExBase

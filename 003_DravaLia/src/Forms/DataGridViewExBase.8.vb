@@ -86,11 +86,13 @@ Namespace Forms
             EnterBottomRight = 8
             EnterBottomRightMore = 9
             EnterBottomRightNextControl = 10
+            Toukiwaku = GridDefault
         End Enum
 
         Public Enum DeleteEmptyRowsType As Integer
             None = 0
             ForErrorCheckAll = 1
+            NotAction = 0
         End Enum
 
         Public Enum DrawHeaderSeqList As Integer
@@ -166,9 +168,9 @@ Namespace Forms
                 End If
             End If
 
-            ' The result is the inverse of the grid's default property for the current cell: True
+            ' The result is the inverse of IsErrorCell for the current cell: True
             ' there gives False.
-            If Me(Me.CurrentCell) Then
+            If Me.IsErrorCell(Me.CurrentCell) Then
                 Return False
             Else
                 Return True

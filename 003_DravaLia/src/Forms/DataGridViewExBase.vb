@@ -15,7 +15,7 @@ Namespace Forms
     Partial Public Class DataGridViewExBase
         Inherits DataGridView
         Implements IControlClear
-        Implements IUserModified
+        Implements IUserModified, IControlErrorCheck
 
 #Region "イベント定義"
         ''' <summary>

@@ -30,11 +30,31 @@ Namespace Forms
             CircleRectBWithMarkB ' 両側円四角（マークあり[B:両側)
             BevelRect           ' 斜角四角
             RoundRect           ' 角丸
+            ' Names the parts' designers use; they paint as an ordinary label.
+            Pattern = None
+            MacOS = None
+            Title = None
+            Style10 = None
+            LeftLine = None
+            Naiyo2 = None
+            ByPattern = None
+            NoBack = None
         End Enum
 
         Public Enum LabelFillModeList
             Normal              ' 通常 
             WebGradation        ' HTML風
+            ' Names the parts' designers use.
+            Gradation = WebGradation
+            Fixed = Normal
+            Pattern = Normal
+            Adjustable = Normal
+            Shoudou = Normal
+            FillOff = Normal
+            SolidFill = Normal
+            TitleOnly = Normal
+            x2 = Normal
+            PatternB = Normal
         End Enum
 
         ''' <summary>
@@ -127,7 +147,7 @@ Namespace Forms
         <Browsable(True), DefaultValue(False)>
         <Description("自動でクリア処理を行う場合はTrueを設定します。")>
         <Category("Extend - 初期化")>
-        Public Property IsControlClear As Boolean
+        Public Property IsControlClear As Boolean Implements IControlClear.IsControlClear
             Get
                 Return _isControlClear
             End Get

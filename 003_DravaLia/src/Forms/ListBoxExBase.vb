@@ -169,7 +169,7 @@ Namespace Forms
         DefaultValue(True), _
         Description("TABキーを独自に制御する場合はTrueを設定します。Trueの場合には、フォーカス移動などEnterキーと同様の振る舞いを行います。"), _
         Category("Extend - 動作")> _
-        Public Overridable Property IsControlTabKey() As Boolean
+        Public Overridable Property IsControlTabKey() As Boolean Implements IInputControl.IsControlTabKey
             Get
                 Return _isControlTabKey
             End Get

@@ -31,7 +31,7 @@ Namespace Forms
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         <Description("他のコントロールのEnabledやVisibleなどの連動情報を設定します。")>
         <Category("Extend - 動作")>
-        Public ReadOnly Property LinkControl As List(Of LinkControlSetteing)
+        Public ReadOnly Property LinkControl As List(Of LinkControlSetteing) Implements ILinkControl.LinkControl
             Get
                 ' The live list is returned, and the designer serializes its contents.
                 Return _linkControl
@@ -130,7 +130,7 @@ Namespace Forms
         <DefaultValue(False)>
         <Description("入力関連のコントロール全般での共通設定を行います。")>
         <Category("Extend - 動作")>
-        Public ReadOnly Property ControlSetting() As InputControlSetting
+        Public ReadOnly Property ControlSetting() As InputControlSetting Implements IInputControl.ControlSetting
             Get
                 Return _myControlSetting
             End Get
@@ -160,7 +160,7 @@ Namespace Forms
         <DefaultValue(True)>
         <Description("Validateイベントを使用してEnterキーが押された場合にエラーチェックを同様に実行する場合はTrueを設定します。")>
         <Category("Extend - 動作")>
-        Public Overridable Property IsErrorCheckValidate() As Boolean
+        Public Overridable Property IsErrorCheckValidate() As Boolean Implements IInputControl.IsErrorCheckValidate
             Get
                 Return _isErrorCheckValidate
             End Get
@@ -175,7 +175,7 @@ Namespace Forms
         ''' コントロールのエラー情報
         ''' </summary>
         <Browsable(False)>
-        Public ReadOnly Property ErrorInfo As InputErrorInfo
+        Public ReadOnly Property ErrorInfo As InputErrorInfo Implements IInputError.ErrorInfo
             Get
                 Return _errorInfo
             End Get
@@ -190,7 +190,7 @@ Namespace Forms
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         <Description("コントロール独自でエラープロバイダの表示方法を指定する場合に設定する内容です。")>
         <Category("Extend - エラーチェック")>
-        Public ReadOnly Property ErrorProviderSetting As InputErrorProviderSetting
+        Public ReadOnly Property ErrorProviderSetting As InputErrorProviderSetting Implements IInputError.ErrorProviderSetting
             Get
                 Return _errorProviderSetting
             End Get
@@ -205,7 +205,7 @@ Namespace Forms
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         <Description("コントロールで処理するエラー処理(動作など)を指定する場合に設定する内容です。")>
         <Category("Extend - エラーチェック")>
-        Public ReadOnly Property ErrorSetting As InputErrorSetting
+        Public ReadOnly Property ErrorSetting As InputErrorSetting Implements IInputError.ErrorSetting
             Get
                 Return _errorSetting
             End Get

@@ -227,7 +227,7 @@ Namespace Forms
             'フォルダが存在しない場合読込は行わない
             If ExistsPrintSettingSaveDir() = False Then Exit Sub
             'ファイルパス読込
-            If IO.File.Exists(MyFPathFullPath()) = False Then
+            If System.IO.File.Exists(MyFPathFullPath()) = False Then
                 ' When there is no saved file, the linked control is cleared so that no path is
                 ' left over from an earlier read.
                 If _filePathLinkControl IsNot Nothing Then _filePathLinkControl.Text = ""

@@ -98,6 +98,11 @@ Public Class TextBoxExBase
         SaveFilePath
         ''' <summary>ディレクトリパス（拡張子などがなくても良い）</summary>
         DirectoryPath
+        ''' <summary>英数字（半角文字と同じ）</summary>
+        Alphanumeric = NarrowChar
+        ''' <summary>チェックを行わない</summary>
+        Standard = None
+        Forbidden_Load = None
     End Enum
 #End Region
 
@@ -207,7 +212,7 @@ Public Class TextBoxExBase
     ''' <summary>
     ''' コントロールの有効状態の設定や取得を行います。
     ''' </summary>
-    Public Overloads Property Enabled As Boolean Implements ILinkControl.Enabled
+    Public Overloads Property Enabled As Boolean
         Get
             Return MyBase.Enabled
         End Get
@@ -223,7 +228,7 @@ Public Class TextBoxExBase
     ''' <summary>
     ''' コントロールの表示状態の設定や取得を行います。
     ''' </summary>
-    Public Overloads Property Visible As Boolean Implements ILinkControl.Visible
+    Public Overloads Property Visible As Boolean
         Get
             Return MyBase.Visible
         End Get
@@ -425,7 +430,7 @@ Public Class TextBoxExBase
     ''' TABキーの制御を自コントロール内で行うかを設定します。
     ''' </summary>
     <Browsable(True), DefaultValue(True), Description("TABキーを独自に制御する場合はTrueを設定します。Trueの場合には、フォーカス移動などEnterキーと同様の振る舞いを行います。"), Category("Extend - 動作")>
-    Public Overridable Property IsControlTabKey As Boolean
+    Public Overridable Property IsControlTabKey As Boolean Implements IInputControl.IsControlTabKey
         Get
             Return _isControlTabKey
         End Get
@@ -441,7 +446,7 @@ Public Class TextBoxExBase
     ''' Validateイベントを使用してEnterキーが押された場合にエラーチェックを同様に実行する場合はTureを設定します。
     ''' </summary>
     <Browsable(True), DefaultValue(True), Description("Validateイベントを使用してEnterキーが押された場合にエラーチェックを同様に実行する場合はTrueを設定します。"), Category("Extend - 動作")>
-    Public Overridable Property IsErrorCheckValidate As Boolean
+    Public Overridable Property IsErrorCheckValidate As Boolean Implements IInputControl.IsErrorCheckValidate
         Get
             Return _isErrorCheckValidate
         End Get
@@ -551,7 +556,7 @@ Public Class TextBoxExBase
     ''' <returns>設定されている内容を返します。</returns>
     ''' <value>設定する内容を設定してください。</value>
     <Browsable(True), DesignerSerializationVisibility(DesignerSerializationVisibility.Content), Description("コントロール独自でエラープロバイダの表示方法を指定する場合に設定する内容です。"), Category("Extend - エラーチェック")>
-    Public ReadOnly Property ErrorProviderSetting As InputErrorProviderSetting
+    Public ReadOnly Property ErrorProviderSetting As InputErrorProviderSetting Implements IInputError.ErrorProviderSetting
         Get
             Return _errorProviderSetting
         End Get
@@ -649,7 +654,7 @@ Public Class TextBoxExBase
     ''' </summary>
     ''' <remarks>ClearTextプロパティがIsControlClear(コントロール自動クリアタイプ)を設定します。</remarks>
     <Browsable(True), DefaultValue(""), Description("自動でクリア処理が行われた場合に設定される文字です"), Category("Extend - 初期化")>
-    Public Property ClearText As String Implements IControlClear.ClearText
+    Public Property ClearText As String
         Get
             Return _clearText
         End Get
@@ -667,7 +672,7 @@ Public Class TextBoxExBase
     ''' 尚、標準で使用可能なものは[ EnterKeyWaitActions列挙体 ]を参照してください。</remarks>
     <Browsable(True), DefaultValue(GetType(EnterKeyWaitActions), "None"), Description("Enterキーが押された場合に行う待ち合わせ動作を設定します。" & vbCrLf &
                                                                                      "WaitCursor：マウスポインタを砂時計に変更"), Category("Extend - 表示")>
-    Public Property EnterKeyWaitAction As EnterKeyWaitActions Implements IInputError.EnterKeyWaitAction
+    Public Property EnterKeyWaitAction As EnterKeyWaitActions
         Get
             Return _enterKeyWaitAction
         End Get
@@ -685,7 +690,7 @@ Public Class TextBoxExBase
     ''' <returns>現在の検索モードを返します。</returns>
     ''' <value>検索モードを設定してください。</value>
     <Browsable(True), DefaultValue(GetType(ControlSearchModeList), "None"), Description("検索動作モードを取得／設定します。"), Category("Extend - 検索")>
-    Public Property ControlSearchMode As ControlSearchModeList
+    Public Property ControlSearchMode As ControlSearchModeList Implements IControlSearch.ControlSearchMode
         Get
             Return _controlSearchMode
         End Get

@@ -4,6 +4,7 @@ Option Explicit On
 Imports System.Windows.Forms
 Imports DravaLia.Errors
 Imports DravaLia.Forms
+Imports RunErrorCheckEnum = DravaLia.EnumType.ControlErrorCheckMode
 
 Namespace Utility
     ''' <summary>
@@ -276,8 +277,8 @@ Namespace Utility
                 ' For a root path GetDirectoryName returns Nothing, and a path ending in a
                 ' separator gives an empty file name. The overload below skips both instead of
                 ' overwriting the dialog. Invalid path characters throw ArgumentException.
-                initialDirectory = IO.Path.GetDirectoryName(initialPath)
-                initialFile = IO.Path.GetFileName(initialPath)
+                initialDirectory = System.IO.Path.GetDirectoryName(initialPath)
+                initialFile = System.IO.Path.GetFileName(initialPath)
             End If
             Return ShowOpenFileDialog(dlg, initialDirectory, initialFile)
         End Function
@@ -436,8 +437,8 @@ Namespace Utility
             If String.IsNullOrEmpty(initialPath) = False Then
                 ' Same split as the open-file overload. A root path or trailing separator leaves
                 ' the missing part unset.
-                initialDirectory = IO.Path.GetDirectoryName(initialPath)
-                initialFile = IO.Path.GetFileName(initialPath)
+                initialDirectory = System.IO.Path.GetDirectoryName(initialPath)
+                initialFile = System.IO.Path.GetFileName(initialPath)
             End If
             Return ShowSaveFileDialog(dlg, initialDirectory, initialFile)
         End Function
