@@ -27,7 +27,7 @@ Namespace DataAccess
         Private Sub Init()
             _isOpen = False
             _isTransaction = False
-            _bindInfo = Nothing
+            _bindInfo = New List(Of SqlBindInfo)
             _bindArrayInfo = New Dictionary(Of String, SqlBindArrayInfo)
         End Sub
 #End Region
@@ -89,7 +89,7 @@ Namespace DataAccess
         End Property
 
         ''' <summary>
-        ''' Single-value binds. AddBindInfo replaces them wholesale, and they are reset to Nothing
+        ''' Single-value binds. AddBindInfo replaces them wholesale, and they are reset to an empty list
         ''' after every Execute call.
         ''' </summary>
         Protected Property BindInfo As List(Of SqlBindInfo)
@@ -325,9 +325,17 @@ Namespace DataAccess
         Public Overridable Sub ExcuteClear()
             ' Called from the Finally of each Execute method, so bind values never carry over to
             ' the next statement, even after an exception.
-            _bindInfo = Nothing
+            _bindInfo = New List(Of SqlBindInfo)
             _bindArrayInfo = New Dictionary(Of String, SqlBindArrayInfo)
         End Sub
+
+        ''' <summary>
+        ''' 指定された SQL の実行（ SELECT 文向け ）を行います。実行モードは MODE_SINGLE_SQL です。
+        ''' </summary>
+        ''' <param name="sql"> 実行する SQL を入力します。 </param>
+        Public Overridable Function ExecuteReader(ByVal sql As String) As AbstractDataReader
+            Return ExecuteReader(sql, EnumType.DbExecuteMode.MODE_SINGLE_SQL)
+        End Function
 
         ''' <summary>
         ''' 指定された SQL の実行（ SELECT 文向け ）を行います。
@@ -364,6 +372,14 @@ Namespace DataAccess
         End Function
 
         ''' <summary>
+        ''' 指定された SQL の実行（ INSERT, UPDATE, DELETE 文向け ）を行います。実行モードは MODE_SINGLE_SQL です。
+        ''' </summary>
+        ''' <param name="sql"> 実行する SQL を入力します。 </param>
+        Public Overridable Function ExecuteNonQuery(ByVal sql As String) As Integer
+            Return ExecuteNonQuery(sql, EnumType.DbExecuteMode.MODE_SINGLE_SQL)
+        End Function
+
+        ''' <summary>
         ''' 指定された SQL の実行（ INSERT, UPDATE, DELETE 文向け ）を行います。
         ''' </summary>
         ''' <param name="sql"> 実行する SQL を入力します。 </param>
@@ -392,6 +408,13 @@ Namespace DataAccess
                 Me.ExcuteClear()
             End Try
         End Function
+
+        ''' <summary>
+        ''' オブジェクトの廃棄処理を行います（Dispose と同じ）。
+        ''' </summary>
+        Public Sub Disposable()
+            Dispose()
+        End Sub
 
         ''' <summary>
         ''' オブジェクトの廃棄処理を行います。

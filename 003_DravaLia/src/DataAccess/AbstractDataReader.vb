@@ -244,6 +244,21 @@ Namespace DataAccess
         ''' Read 処理にて取得された当該カラムのデータを取得します。
         ''' </summary>
         ''' <param name="i"> 順序 </param>
+        ''' <returns> データが取得できなかった場合は例外を生成します。 </returns>
+        Public ReadOnly Property ItemDec(ByVal i As Integer) As Decimal
+            Get
+                Try
+                    Return Decimal.Parse(OnItem(i).ToString())
+                Catch ex As Exception
+                    Throw New BaseException(String.Concat("[ AbstractDataReader.ItemDec ]で指定された[ i = ", i, " ]の型変換に失敗しました。"), False)
+                End Try
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' Read 処理にて取得された当該カラムのデータを取得します。
+        ''' </summary>
+        ''' <param name="i"> 順序 </param>
         ''' <returns> データが取得できなかった場合は Nothing を返します。 </returns>
         Public ReadOnly Property ItemIntNull(ByVal i As Integer) As Integer?
             Get
