@@ -63,6 +63,24 @@ Namespace Forms
         End Function
 
         ''' <summary>
+        ''' 質問メッセージボックスを表示します。デフォルトボタンは「はい」です。
+        ''' </summary>
+        ''' <param name="msg">表示するメッセージ（列挙体）</param>
+        ''' <returns>選択ボタン</returns>
+        Public Shared Function ShowQues(ByVal msg As Core.EnumType.MsgEnumQuestion) As DialogResult
+            Return ShowQues(msg, False)
+        End Function
+
+        ''' <summary>
+        ''' 質問メッセージボックスを表示します。デフォルトボタンは「はい」です。
+        ''' </summary>
+        ''' <param name="msg">表示するメッセージ（文字列）</param>
+        ''' <returns>選択ボタン</returns>
+        Public Shared Function ShowQues(ByVal msg As String) As DialogResult
+            Return ShowQues(msg, False)
+        End Function
+
+        ''' <summary>
         ''' 質問メッセージボックスを表示します。
         ''' </summary>
         ''' <param name="msg">表示するメッセージ（文字列）</param>
