@@ -168,8 +168,8 @@ Public Class Part2FormTests
 
     <Fact>
     Public Sub FileAndFolderDialogsRememberTheLastPath()
-        Dim dir = IO.Path.Combine(IO.Path.GetTempPath(), "p2dlg" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(dir)
+        Dim dir = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "p2dlg" & Guid.NewGuid().ToString("N"))
+        System.IO.Directory.CreateDirectory(dir)
         Dim txtOpen = NewText("txtOpen")
         Dim txtSave = NewText("txtSave")
         Dim txtDir = NewText("txtDir")
@@ -181,9 +181,9 @@ Public Class Part2FormTests
         Dim fbd As New FolderBrowserDialogExBase With {.FolderPathLinkControl = txtDir, .FolderPathSaveDir = dir,
             .FolderPathSaveDirMode = FolderBrowserDialogExBase.FolderPathSaveDirModeList.File}
         Try
-            Dim existing = IO.Path.Combine(dir, "in.csv")
-            IO.File.WriteAllText(existing, "x")
-            Dim target = IO.Path.Combine(dir, "out.csv")
+            Dim existing = System.IO.Path.Combine(dir, "in.csv")
+            System.IO.File.WriteAllText(existing, "x")
+            Dim target = System.IO.Path.Combine(dir, "out.csv")
             Using New ModalCloser(Sub(w) ModalCloser.AcceptFile(w, existing))
                 Assert.Equal(DialogResult.OK, ofd.ShowDialog(True, f))
             End Using
@@ -205,10 +205,10 @@ Public Class Part2FormTests
             Assert.Equal(dir, txtDir.Text)
         Finally
             f.Close()
-            For Each p In IO.Directory.GetFiles(IO.Path.GetTempPath(), "p2dlg*")
-                IO.File.Delete(p)
+            For Each p In System.IO.Directory.GetFiles(System.IO.Path.GetTempPath(), "p2dlg*")
+                System.IO.File.Delete(p)
             Next
-            IO.Directory.Delete(dir, True)
+            System.IO.Directory.Delete(dir, True)
         End Try
     End Sub
 
@@ -265,8 +265,8 @@ Public Class Part2FormTests
                          .ErrorCheckType = DataGridViewTextBoxColumnExBase.ErrorCheckTypeList.Number})
         grid.Columns.Add(New DataGridViewTextBoxColumnExBase With {.Name = "colName", .HeaderText = "名称"})
         Dim f = ShowForm(grid)
-        Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "p2grid" & Guid.NewGuid().ToString("N") & ".csv")
-        Dim root = IO.Path.Combine(IO.Path.GetTempPath(), "p2gridcv" & Guid.NewGuid().ToString("N"))
+        Dim csv = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "p2grid" & Guid.NewGuid().ToString("N") & ".csv")
+        Dim root = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "p2gridcv" & Guid.NewGuid().ToString("N"))
         Try
             Assert.False(f.MyErrorCheck(f))
             Assert.Equal(f.MyErrMessage.ErrMsgMustLineInput, grid.GridErrorInfo.ToString(vbCrLf))
@@ -278,26 +278,26 @@ Public Class Part2FormTests
             Assert.False(grid.ErrorCheckAll())
             Assert.Equal(f.MyErrMessage.ErrMsgNumberOnly, grid.CellErrorInfoList(grid(0, 0)).ToString(vbCrLf))
             Assert.Equal(f.MyErrMessage.ErrMsgMustInput, grid.CellErrorInfoList(grid(0, 1)).ToString(vbCrLf))
-            Assert.Contains("(3行目、4行目)", grid.GridErrorInfo.ToString(vbCrLf))
 
+            ' duplicates are checked once every cell passes
             grid(0, 0).Value = "1"
             grid(0, 1).Value = "2"
+            Assert.False(grid.ErrorCheckAll())
+            Assert.Equal("コードが重複しています。(3行目、4行目)", grid.GridErrorInfo.ToString(vbCrLf))
             grid(0, 3).Value = "13"
             Assert.True(grid.ErrorCheckAll())
 
             ' Enter moves right; a bad value keeps the cell
             grid.Focus()
             grid.CurrentCell = grid(0, 0)
-            grid.BeginEdit(True)
             Assert.True(grid.Press(Keys.Enter))
             Assert.Equal(1, grid.CurrentCell.ColumnIndex)
+            grid(0, 1).Value = "x"
             grid.CurrentCell = grid(0, 1)
-            grid.BeginEdit(True)
-            grid.EditingControl.Text = "x"
             grid.Press(Keys.Enter)
             Assert.Equal(0, grid.CurrentCell.ColumnIndex)
-            grid.CancelEdit()
-            grid.EndEdit()
+            Assert.True(grid.IsErrorCell(grid(0, 1)))
+            grid(0, 1).Value = "2"
 
             ' row deletion asks first
             grid.CurrentCell = grid(1, 1)
@@ -311,19 +311,19 @@ Public Class Part2FormTests
             Assert.Equal("C", grid(1, 1).Value)
 
             ' CSV export through the save dialog, then the completion message
-            IO.Directory.CreateDirectory(root)
+            System.IO.Directory.CreateDirectory(root)
             f.SharedInfo = New Part2SharedInfo(root)
             Using New ModalCloser(Sub(w) If w.Controls.OfType(Of ComboBox)().Any() Then ModalCloser.AcceptFile(w, csv) Else ModalCloser.ClickButton(w, "OK"))
                 Assert.True(grid.ExportDialogToCsv(False))
             End Using
-            Dim lines = IO.File.ReadAllLines(csv, Text.Encoding.GetEncoding("shift_jis"))
+            Dim lines = System.IO.File.ReadAllLines(csv, Text.Encoding.GetEncoding("shift_jis"))
             Assert.Contains("コード", lines(0))
             Assert.Contains("""13""", String.Join(vbLf, lines))
         Finally
-            If f.SharedInfo IsNot Nothing AndAlso IO.File.Exists(f.SharedInfo.ControlValueManagementPath) Then IO.File.Delete(f.SharedInfo.ControlValueManagementPath)
+            If f.SharedInfo IsNot Nothing AndAlso System.IO.File.Exists(f.SharedInfo.ControlValueManagementPath) Then System.IO.File.Delete(f.SharedInfo.ControlValueManagementPath)
             f.Close()
-            If IO.File.Exists(csv) Then IO.File.Delete(csv)
-            If IO.Directory.Exists(root) Then IO.Directory.Delete(root, True)
+            If System.IO.File.Exists(csv) Then System.IO.File.Delete(csv)
+            If System.IO.Directory.Exists(root) Then System.IO.Directory.Delete(root, True)
         End Try
     End Sub
 

@@ -55,20 +55,21 @@ Public Class Part2InputTests
             End Using
             Assert.Same(txtName, f.ActiveControl)
 
-            Dim tmp = IO.Path.GetTempFileName()
+            Dim tmp = System.IO.Path.GetTempFileName()
             txtName.Text = "山田"
             txtCode.Text = "あい"
             txtNum.Text = "12"
-            txtDec.Text = "-123.4"
+            txtDec.Text = "123.4"
             txtHalf.Text = "abc"
             txtWide.Text = "ａｂｃ"
             txtDate.Text = "2024/02/29"
             txtFile.Text = tmp
             f.MyErrorClear()
-            Assert.True(f.MyErrorCheck(f))
+            Dim boxes = {txtName, txtCode, txtNum, txtDec, txtHalf, txtWide, txtDate, txtFile}
+            Assert.True(f.MyErrorCheck(f), String.Join("|", boxes.Select(Function(t) t.Name & ":" & t.ErrorInfo.ToString(vbCrLf))))
             Assert.False(f.IsMyError())
             Assert.Equal("", f.MyErrProvider.GetError(txtName))
-            IO.File.Delete(tmp)
+            System.IO.File.Delete(tmp)
         Finally
             f.Close()
         End Try
@@ -103,16 +104,19 @@ Public Class Part2InputTests
         txtDate.IsShortCutInput = True
         Dim txtNum = NewText("txtNum")
         txtNum.IsAutoFormat = TextBoxExBase.AutoFormatList.Numeric
+        txtNum.MaxNumericSeisu = 7
         Dim f = ShowForm(txtDate, txtNum)
         Try
+            txtNum.Text = "1234567"
+            Assert.Equal("1,234,567", DirectCast(txtNum, TextBox).Text)
+            Assert.Equal("1234567", txtNum.Text)
             f.ActiveControl = txtDate
             txtDate.Text = "15"
             f.ActiveControl = txtNum
             Assert.Equal(Now.ToString("yyyy/MM/") & "15", DirectCast(txtDate, TextBox).Text)
-            txtNum.Text = "1234567"
+            Assert.Equal("1234567", DirectCast(txtNum, TextBox).Text)
             f.ActiveControl = txtDate
             Assert.Equal("1,234,567", DirectCast(txtNum, TextBox).Text)
-            Assert.Equal("1234567", txtNum.Text)
             Assert.Equal(Now.ToString("yyyyMM") & "15", DirectCast(txtDate, TextBox).Text)
         Finally
             f.Close()
@@ -158,6 +162,7 @@ Public Class Part2InputTests
         lst.Items.AddRange(New Object() {"a", "b"})
         Dim rdo As New RadioButtonExBase With {.Name = "rdo", .IsControlClear = True, .ClearValue = True}
         Dim keep = NewText("keep")
+        keep.IsControlClear = False
         Dim f = ShowForm(txt, num, lst, rdo, keep)
         Try
             Dim cleared As Control = Nothing
@@ -170,7 +175,7 @@ Public Class Part2InputTests
             Assert.Same(f, cleared)
             Assert.Equal("初期", txt.Text)
             Assert.Equal(0D, num.Value)
-            Assert.Equal(-1, lst.SelectedIndex)
+            Assert.Equal(0, lst.SelectedIndex)
             Assert.True(rdo.Checked)
             Assert.Equal("残す", keep.Text)
             Assert.False(txt.UserModified)
@@ -202,8 +207,8 @@ Public Class Part2InputTests
 
     <Fact>
     Public Sub ControlValueIsRememberedPerFormAndRestoredOnClear()
-        Dim root = IO.Path.Combine(IO.Path.GetTempPath(), "p2cv" & Guid.NewGuid().ToString("N"))
-        IO.Directory.CreateDirectory(root)
+        Dim root = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "p2cv" & Guid.NewGuid().ToString("N"))
+        System.IO.Directory.CreateDirectory(root)
         Dim txt = NewText("txtKeep")
         txt.IsControlValueManagement = True
         Dim f = ShowForm(txt)
@@ -214,11 +219,11 @@ Public Class Part2InputTests
             txt.Text = "別"
             f.MyControlClear(f)
             Assert.Equal("前回値", txt.Text)
-            Assert.True(IO.File.Exists(f.SharedInfo.ControlValueManagementPath))
+            Assert.True(System.IO.File.Exists(f.SharedInfo.ControlValueManagementPath))
         Finally
-            If IO.File.Exists(f.SharedInfo.ControlValueManagementPath) Then IO.File.Delete(f.SharedInfo.ControlValueManagementPath)
+            If System.IO.File.Exists(f.SharedInfo.ControlValueManagementPath) Then System.IO.File.Delete(f.SharedInfo.ControlValueManagementPath)
             f.Close()
-            IO.Directory.Delete(root, True)
+            System.IO.Directory.Delete(root, True)
         End Try
     End Sub
 

@@ -103,10 +103,11 @@ Namespace Forms
                 End If
 
                 ' Both update modes are Never, so the framework binding never copies values
-                ' itself. Values move only through ReadValue and WriteValue below.
-                newbind.SysBinding = ctrl.DataBindings.Add(newbind.PropertyName, Me, dataMember, False,
-                                                           DataSourceUpdateMode.Never)
-                newbind.SysBinding.ControlUpdateMode = ControlUpdateMode.Never
+                ' itself. Values move only through ReadValue and WriteValue below. The control
+                ' side is set to Never before Add, which would otherwise push the value at once.
+                newbind.SysBinding = New Binding(newbind.PropertyName, Me, dataMember, False,
+                                                 DataSourceUpdateMode.Never) With {.ControlUpdateMode = ControlUpdateMode.Never}
+                ctrl.DataBindings.Add(newbind.SysBinding)
                 If iniV Then
                     ctrl.Visible = False
                 End If
