@@ -260,7 +260,7 @@ Public Class Part2FormTests
     <Fact>
     Public Sub GridChecksRowsDuplicatesMovesDeletesAndExports()
         Dim grid As New KeyGrid With {.Name = "grid", .Size = New Size(400, 200), .IsMustLineInput = True, .IsDupeInput = "colCode",
-                                      .CellMove = DataGridViewExBase.CellMoveModeType.EnterRight, .IsRowDeleteMsg = True}
+                                      .CellMove = DataGridViewExBase.CellMoveModeType.EnterRight, .IsRowDeleteMsg = True, .IsBeginEditOnEnter = False, .IsDoCheckCellEndEdit = False}
         grid.Columns.Add(New DataGridViewTextBoxColumnExBase With {.Name = "colCode", .HeaderText = "コード", .IsMustInput = True,
                          .ErrorCheckType = DataGridViewTextBoxColumnExBase.ErrorCheckTypeList.Number})
         grid.Columns.Add(New DataGridViewTextBoxColumnExBase With {.Name = "colName", .HeaderText = "名称"})
