@@ -13,7 +13,6 @@ Namespace Forms
             Button5
         End Enum
 
-        Private ReadOnly _lblMessage As New Label
         Private ReadOnly _buttons As New List(Of Button)
 
         Public Sub New()
@@ -21,21 +20,10 @@ Namespace Forms
             Me.MaximizeBox = False
             Me.MinimizeBox = False
             Me.StartPosition = FormStartPosition.CenterParent
-            Me.ClientSize = New Size(420, 130)
-            _lblMessage.SetBounds(12, 12, 396, 70)
-            Me.Controls.Add(_lblMessage)
+            Me.ClientSize = New Size(420, 50)
         End Sub
 
         Public Property ClickButton As ClickButtonList = ClickButtonList.Button1
-
-        Public Property Message As String
-            Get
-                Return _lblMessage.Text
-            End Get
-            Set(value As String)
-                _lblMessage.Text = value
-            End Set
-        End Property
 
         ''' <summary>ボタンを左から順に作成します。既定のボタンはMsbDefaultButtonの値(0始まり)の位置です。</summary>
         Public Sub InitButtons(labels As List(Of String), defaultButton As EnumType.MsbDefaultButton)
@@ -46,7 +34,7 @@ Namespace Forms
             Dim x As Integer = Me.ClientSize.Width - 12 - labels.Count * 81
             For i As Integer = 0 To Math.Min(labels.Count, 5) - 1
                 Dim btn As New Button With {.Text = labels(i), .Tag = CType(i, ClickButtonList)}
-                btn.SetBounds(x + i * 81, 92, 75, 26)
+                btn.SetBounds(x + i * 81, 12, 75, 26)
                 AddHandler btn.Click, AddressOf Button_Click
                 _buttons.Add(btn)
                 Me.Controls.Add(btn)

@@ -6,7 +6,7 @@ Namespace Forms
     Public Class PanelExBase
         Inherits Panel
 
-        ''' <summary>None: 枠なし、Single: 標準の単線枠、Line: 細線(BorderColor)で枠を描画</summary>
+        ''' <summary>None: 枠なし、Single: 標準の単線枠、Line: 細線で枠を描画</summary>
         Public Enum BorderStyleList
             None
             [Single]
@@ -27,13 +27,10 @@ Namespace Forms
             End Set
         End Property
 
-        <System.ComponentModel.Category("Extend - 表示")>
-        Public Property BorderColor As Color = SystemColors.ControlDark
-
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)
             If _borderStyleEx = BorderStyleList.Line Then
-                Using p As New Pen(BorderColor)
+                Using p As New Pen(SystemColors.ControlDark)
                     e.Graphics.DrawRectangle(p, 0, 0, ClientSize.Width - 1, ClientSize.Height - 1)
                 End Using
             End If
