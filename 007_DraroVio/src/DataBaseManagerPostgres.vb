@@ -631,8 +631,7 @@ Public Class DataBaseManagerPostgres
         cmd.Parameters.Clear()
         Select Case mode
             Case DbExecuteMode.MODE_SINGLE_SQL
-                ' BindInfo is Nothing when no binds were added, as for GetSysDateTime.
-                For Each info In If(Me.BindInfo, New List(Of SqlBindInfo))
+                For Each info In Me.BindInfo
                     If info.BindParamValue Is Nothing Then
                         ' Nothing is sent as DBNull so that the parameter binds as SQL NULL.
                         cmd.Parameters.AddWithValue(info.BindParamName, DBNull.Value)
