@@ -21,9 +21,9 @@ Public Class AwsLibraryTests
 
     <Fact>
     Public Sub FileUpLoadSendsALargeFileInParts()
-        Dim bucket = NewBucket(), file = Path.Combine(NewFolder(), "big.bin")
-        File.WriteAllBytes(file, New Byte(17 * 1024 * 1024 - 1) {})
-        Assert.True(New AwsUpLoadUtility(Connect(bucket)).AwsFileUpLoad(file))
+        Dim bucket = NewBucket(), big = Path.Combine(NewFolder(), "big.bin")
+        File.WriteAllBytes(big, New Byte(17 * 1024 * 1024 - 1) {})
+        Assert.True(New AwsUpLoadUtility(Connect(bucket)).AwsFileUpLoad(big))
         Dim meta = S3.GetObjectMetadata(bucket, "data/big.bin")
         Assert.Equal(17L * 1024 * 1024, meta.ContentLength)
         Assert.Contains("-", meta.ETag) ' a multipart upload's ETag ends in "-<parts>"

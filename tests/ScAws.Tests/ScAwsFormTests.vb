@@ -78,18 +78,22 @@ Public Class ScAwsFormTests
         Dim bucket = NewBucket(), file = NewFile("a.csv", "1,2"), before = X11.Windows()
         Dim exe = GetType(Sc_Aws.ScAws).Assembly.Location
         Using p = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" 1 testing testing {bucket} data ""{file}""") With {.UseShellExecute = False})
-            ' The run starts at Load; its message box is closed first, then the form, as a user does.
+            ' The run starts at Load. Its message box is closed first, then the form, as a user
+            ' does. A message box is a named window of the form's own X client (the top bits of a
+            ' window id); the program's hidden windows have no name.
             Dim sawBox = False
             For i = 1 To 120
                 If p.WaitForExit(500) Then Exit For
-                Dim wins = X11.Windows().Where(Function(w) Not before.ContainsKey(w.Key)).ToList()
-                Dim boxes = wins.Where(Function(w) w.Value <> "AWS設定").ToList()
+                Dim wins = X11.Windows().Where(Function(w) w.Value <> "" AndAlso Not before.ContainsKey(w.Key)).ToList()
+                Dim frm = wins.FirstOrDefault(Function(w) w.Value = "AWS設定").Key
+                If frm = IntPtr.Zero Then Continue For
+                Dim boxes = wins.Where(Function(w) w.Key <> frm AndAlso w.Key.ToInt64() >> 21 = frm.ToInt64() >> 21).ToList()
                 sawBox = sawBox OrElse boxes.Count > 0
-                For Each w In If(boxes.Count > 0 OrElse Not sawBox, boxes, wins)
+                For Each w In If(boxes.Count > 0 OrElse Not sawBox, boxes, wins.Where(Function(x) x.Key = frm))
                     X11.Close(w.Key)
                 Next
             Next
-            If Not p.HasExited Then p.Kill()
+            If Not p.WaitForExit(0) Then p.Kill() : p.WaitForExit()
             Assert.True(sawBox)
             Assert.Equal(0, p.ExitCode)
         End Using
