@@ -66,8 +66,8 @@ Friend Module TestHelper
                     Using frm As New Sc_Aws.ScAws, closer As New Windows.Forms.Timer With {.Interval = 200}
                         AddHandler closer.Tick,
                             Sub()
-                                For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot frm).ToList()
-                                    shown.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(box)))
+                                For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                    shown.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
                                     box.Close()
                                 Next
                             End Sub
