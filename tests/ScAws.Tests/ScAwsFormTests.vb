@@ -61,8 +61,7 @@ Public Class ScAwsFormTests
         Dim bucket = NewBucket(), file = NewFile("a.csv", "1"), rv As String = Nothing
         ' An empty required box: the check shows its error and nothing is sent.
         Dim msgs = RunForm(Sub(f) Fill(f, bucket, "", {"rdbUpLoad"}, "txtUpLoadFile", file), rv)
-        Assert.Single(msgs)
-        Assert.NotEqual(Done, msgs(0))
+        Assert.Contains("Key", Assert.Single(msgs))
         Assert.Empty(Keys(bucket))
         ' A bucket that does not exist fails the connection check.
         msgs = RunForm(Sub(f) Fill(f, "scaws-no-such-bucket", "data", {"rdbUpLoad"}, "txtUpLoadFile", file), rv)
