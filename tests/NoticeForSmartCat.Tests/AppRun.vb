@@ -100,7 +100,7 @@ Public Class AppRun
             If Not p.WaitForExit(120000) Then p.Kill()
             p.WaitForExit()
             Output = out.Result & err.Result
-            Assert.DoesNotContain("DRIVER ", Output)
+            Assert.False(Output.Contains("DRIVER "), Output)
             Return p.ExitCode
         End Using
     End Function
@@ -108,6 +108,6 @@ Public Class AppRun
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not _server.HasExited Then _server.Kill()
         _server.Dispose()
-        Directory.Delete(Root, True)
+        If Environment.GetEnvironmentVariable("NOTICE_KEEP") Is Nothing Then Directory.Delete(Root, True)
     End Sub
 End Class

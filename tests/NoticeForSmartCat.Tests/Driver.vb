@@ -18,11 +18,11 @@ Public Module Driver
 
     Private Sub RunApp()
         Dim script As String = Environment.GetEnvironmentVariable("NOTICE_SCRIPT")
-        If Not String.IsNullOrEmpty(script) Then
-            Dim t As New Thread(Sub() Drive(script)) With {.IsBackground = True}
-            t.Start()
-        End If
+        Dim t As New Thread(Sub() Drive(script)) With {.IsBackground = True}
+        If Not String.IsNullOrEmpty(script) Then t.Start()
         AppDomain.CurrentDomain.ExecuteAssembly(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NoticeForSmartCat.exe"))
+        ' the program has ended: the script must end too (its waits time out)
+        If t.IsAlive Then t.Join()
     End Sub
 
     Private Sub Drive(script As String)
@@ -34,12 +34,13 @@ Public Module Driver
         End Try
     End Sub
 
-    ''' <summary>Waits for a shown form of this class name (MessageBoxForm for a message box).</summary>
+    ''' <summary>Waits for a form of this class name (MessageBoxForm for a message box) to have raised Shown (after its Load).</summary>
     Public Function WaitForm(typeName As String) As Form
-        For i As Integer = 1 To 600
+        Dim shown As FieldInfo = GetType(Form).GetField("shown_raised", BindingFlags.NonPublic Or BindingFlags.Instance)
+        For i As Integer = 1 To 1200
             Try
-                Dim f As Form = Application.OpenForms.Cast(Of Form).ToList().FirstOrDefault(Function(x) x.GetType().Name = typeName AndAlso x.Visible)
-                If f IsNot Nothing Then Thread.Sleep(200) : Return f
+                Dim f As Form = Application.OpenForms.Cast(Of Form).ToList().FirstOrDefault(Function(x) x.GetType().Name = typeName AndAlso x.Visible AndAlso CBool(shown.GetValue(x)))
+                If f IsNot Nothing Then Return f
             Catch ex As InvalidOperationException
             End Try
             Thread.Sleep(50)
