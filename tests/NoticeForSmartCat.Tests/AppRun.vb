@@ -108,6 +108,6 @@ Public Class AppRun
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not _server.HasExited Then _server.Kill()
         _server.Dispose()
-        If Environment.GetEnvironmentVariable("NOTICE_KEEP") Is Nothing Then Directory.Delete(Root, True)
+        Directory.Delete(Root, True)
     End Sub
 End Class

@@ -157,6 +157,12 @@ Public Class Scripts
         Answer(DialogResult.Yes)
         Assert.Equal("処理が正常に完了しました。", Answer(DialogResult.OK))
         WaitClosed(st)
+        ' opened again it shows what was saved (password decrypted); 終了 closes it
+        Press(main, "btnSettings")
+        st = WaitForm("BondC01S")
+        OnUI(st, Sub() Assert.Equal({"3", "proxyuser", "password"}, {CStr(Ctl(Of ComboBox)(st, "cmbProxy").SelectedValue), Ctl(Of TextBox)(st, "txtProxyUser").Text, Ctl(Of TextBox)(st, "txtProxyPassword").Text}))
+        Press(st, "btnExit")
+        WaitClosed(st)
         CloseForm(main)
     End Sub
 
@@ -174,6 +180,11 @@ Public Class Scripts
         Assert.True(Ctl(Of Control)(st, "pnlSystemSettings").Visible)
         Dim data2 As String = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory))), "data2")
         OnUI(st, Sub() Ctl(Of TextBox)(st, "txtPathUserSetting").Text = data2)
+        Press(st, "btnPathUserSetting")
+        Dim folder As Form = WaitForm("DialogForm")
+        OnUI(folder, Sub() folder.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+        WaitClosed(folder)
+        OnUI(st, Sub() Assert.Equal(data2, Ctl(Of TextBox)(st, "txtPathUserSetting").Text))
         Press(st, "btnRegist")
         Answer(DialogResult.Yes)
         Assert.Equal("処理が正常に完了しました。", Answer(DialogResult.OK))
