@@ -171,6 +171,7 @@ Partial Class Bond750
         Me.dgvGaldenexHdImp.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvGaldenexHdImp.ColumnHeadersVisible = False
         Me.dgvGaldenexHdImp.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colYhdDisplayDate, Me.colYhdShowTitle, Me.colYhdLink, Me.colYhdLinkUrl})
+        Me.bdsGaldenexHdImp.DataSource = GetType(SmartCatTools.Entity.BoundaryEntity.BnEntityNoticeList)
         Me.dgvGaldenexHdImp.DataSource = Me.bdsGaldenexHdImp
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Window
@@ -262,6 +263,7 @@ Partial Class Bond750
         Me.dgvSmartCatInfo.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvSmartCatInfo.ColumnHeadersVisible = False
         Me.dgvSmartCatInfo.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colScDisplayDate, Me.colScShowTitle, Me.colScLink, Me.colScLinkUrl})
+        Me.bdsSmartCatInfo.DataSource = GetType(SmartCatTools.Entity.BoundaryEntity.BnEntityNoticeList)
         Me.dgvSmartCatInfo.DataSource = Me.bdsSmartCatInfo
         DataGridViewCellStyle7.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle7.BackColor = System.Drawing.SystemColors.Window

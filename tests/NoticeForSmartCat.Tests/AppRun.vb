@@ -51,7 +51,13 @@ Public Class AppRun
         File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$0"" > """ & Path.Combine(Root, "opened.txt") & """" & vbLf)
         Process.Start("chmod", "+x """ & browser & """").WaitForExit()
         Directory.CreateDirectory(DataDir)
-        Setting("PathUserSetting") = DataDir
+        ' the settings as shipped (a run writes into the built exe.config), data under Root
+        Dim config As Configuration = OpenConfig()
+        For Each add As XElement In XDocument.Load(Path.Combine(shipped, "App.config")).Descendants("add")
+            config.AppSettings.Settings(add.@key).Value = add.@value
+        Next
+        config.AppSettings.Settings("PathUserSetting").Value = DataDir
+        config.Save()
         For i As Integer = 1 To 100
             Try
                 Using c As New TcpClient("127.0.0.1", port)
