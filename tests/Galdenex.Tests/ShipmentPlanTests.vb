@@ -90,7 +90,7 @@ Public Class ShipmentPlanTests
     End Sub
 
     <Fact>
-    Public Sub SameFileErrorRefusesExistingFile()
+    Public Sub ExistingFileRefused()
         Dim f = Path.Combine(NewDir(), "suyotei2.dat")
         File.WriteAllText(f, "old")
         Dim shown As New List(Of String)
@@ -100,14 +100,19 @@ Public Class ShipmentPlanTests
                 Sub()
                     For Each box In Application.OpenForms.Cast(Of Form)().ToList()
                         shown.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(box)))
-                        box.Close()
+                        Dim no = box.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text = "No")
+                        If no Is Nothing Then box.Close() Else no.PerformClick()
                     Next
                 End Sub
             closer.Start()
             Assert.False(w.CreateShipmentPlanFile(New List(Of ShipmentPlanEntity) From {Record(w, "0", "1")}, f))
+            Assert.Contains(shown, Function(s) s IsNot Nothing AndAlso s.StartsWith("指定されたファイルが存在します。"))
+            ' ShowQesMessage asks MSGW071Q; "No" keeps the file.
+            w.ExportFileAction = ShipmentPlanEdiFixedWriter.ExportFileActionList.ShowQesMessage
+            Assert.False(w.CreateShipmentPlanFile(New List(Of ShipmentPlanEntity) From {Record(w, "0", "1")}, f))
+            Assert.Contains(shown, Function(s) s IsNot Nothing AndAlso s.Contains("上書きしてもよろしいですか？") AndAlso s.Contains(f))
         End Using
         Assert.Equal("old", File.ReadAllText(f))
-        Assert.Contains(shown, Function(s) s IsNot Nothing AndAlso s.StartsWith("指定されたファイルが存在します。"))
     End Sub
 
 End Class
