@@ -31,10 +31,10 @@ Module MainModule
         ' it fails, the process exits with code -1.
         Try
             '起動ログ出力
-            Dim param As Hashtable = LogWriterUtility.LogAdd("バージョン", Norroto.Scat.Core.Utility.SharedApplication.GetVersionForAssembly)
+            Dim param As Hashtable = LogWriterUtility.LogAdd("バージョン", DravaLia.Utility.SharedApplication.GetVersionForAssembly)
             LogWriterUtility.LogInfo("管理情報収集ツール（AWS）起動処理を開始しました。", param)
         Catch ex As Exception
-            Norroto.Scat.Core.Forms.MessageBoxExBase.ShowError("ログ出力に失敗するため起動できません。")
+            DravaLia.Forms.MessageBoxExBase.ShowError("ログ出力に失敗するため起動できません。")
             System.Environment.Exit(-1)
             End
         End Try
@@ -42,7 +42,7 @@ Module MainModule
         '二重起動チェック
         If Process.GetProcessesByName(Process.GetCurrentProcess.ProcessName).Length > 1 Then
             'すでに起動していると判断する
-            Norroto.Scat.Core.Forms.MessageBoxExBase.ShowWarning("既にシステムが起動しています。")
+            DravaLia.Forms.MessageBoxExBase.ShowWarning("既にシステムが起動しています。")
             ' Reached when the lookup finds this process plus at least one other with the same
             ' process name.
             LogWriterUtility.LogWarn("既にシステムが起動しています。")
@@ -113,11 +113,11 @@ Module MainModule
             'エラーメッセージ出力
             '自動運転時は警告ダイアログを出すと運転が止まるため
             If sysAuto = "1" Then
-                Norroto.Scat.Core.Forms.MessageBoxExBase.ShowError(msg & vbCrLf & "処理を終了します。")
+                DravaLia.Forms.MessageBoxExBase.ShowError(msg & vbCrLf & "処理を終了します。")
                 '中断終了
                 System.Environment.Exit(-1)
             Else
-                Norroto.Scat.Core.Forms.MessageBoxExBase.ShowError(msg)
+                DravaLia.Forms.MessageBoxExBase.ShowError(msg)
             End If
         End If
         ' The entities are stored even after a failed read, so the form gets an object carrying
@@ -132,7 +132,7 @@ Module MainModule
                 errorFlag = "1"
                 Dim param As Hashtable = LogWriterUtility.LogAdd("設定ファイル取込エラー", "設定ファイルに未記入が存在します")
                 LogWriterUtility.LogWarn("設定ファイルエラー", param)
-                Norroto.Scat.Core.Forms.MessageBoxExBase.ShowError("設定ファイルに未記入が存在します。確認してください。")
+                DravaLia.Forms.MessageBoxExBase.ShowError("設定ファイルに未記入が存在します。確認してください。")
                 '自動実行なら終了
                 If sysAuto = "1" Then
                     '中断終了
@@ -147,7 +147,7 @@ Module MainModule
                 errorFlag = "1"
                 Dim param As Hashtable = LogWriterUtility.LogAdd("設定ファイル取込エラー", "設定ファイルに半角文字以外が指定されています。")
                 LogWriterUtility.LogWarn("設定ファイルエラー", param)
-                Norroto.Scat.Core.Forms.MessageBoxExBase.ShowError("設定ファイルに半角文字以外が指定されています。確認してください。")
+                DravaLia.Forms.MessageBoxExBase.ShowError("設定ファイルに半角文字以外が指定されています。確認してください。")
                 '自動実行なら終了
                 If sysAuto = "1" Then
                     '中断終了
@@ -386,7 +386,7 @@ Module MainModule
     Public Function WarnChkNarrowChar(ByVal strValue As String) As Boolean
 
         If Not String.IsNullOrEmpty(strValue) Then
-            If Not Norroto.Scat.Core.Utility.SharedCheck.IsNarrowChar(strValue) Then
+            If Not DravaLia.Utility.SharedCheck.IsNarrowChar(strValue) Then
                 Return False
             End If
         End If

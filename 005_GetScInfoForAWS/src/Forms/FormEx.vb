@@ -153,7 +153,7 @@ Public Class FormEx
           .OfType(Of TabControl) _
           .Select(Function(x) x)
 
-        For Each tab In tabs
+        For Each tab As TabControl In tabs
             tab.Font = New Font("MS UI Gothic", 12)
         Next
 

@@ -40,7 +40,7 @@ Namespace Manager.DatabaseEntityManager
 
             MyDatabase.AddBindInfo(builder)
 
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, EnumType.DbExecuteMode.Reader)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Reader)
 
                 While dataReader.Read()
                     Dim ent As New entityType
@@ -79,7 +79,7 @@ Namespace Manager.DatabaseEntityManager
             End With
 
             MyDatabase.AddBindInfo(builder)
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, EnumType.DbExecuteMode.Reader)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Reader)
                 While dataReader.Read()
                     Dim ent As New entityType
 

@@ -70,7 +70,7 @@ Namespace Manager.DatabaseEntityManagerBase
             ' 3600 seconds lets a whole-database vacuum run for up to one hour. ClearProperties
             ' below sets the timeout back to CommandTimeoutDefault.
             MyDatabase.CommandTimeout = 3600
-            MyDatabase.ExecuteNonQuery(builder.ToSql, EnumType.DbExecuteMode.Update)
+            MyDatabase.ExecuteNonQuery(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Update)
             MyDatabase.ClearProperties()
         End Sub
 
@@ -87,7 +87,7 @@ Namespace Manager.DatabaseEntityManagerBase
             ' pass an existing table name written as PostgreSQL should read it.
             builder.AddSqlLine("VACUUM ANALYZE " & tabName)
             MyDatabase.CommandTimeout = 3600
-            MyDatabase.ExecuteNonQuery(builder.ToSql.Replace(vbCrLf, " "), EnumType.DbExecuteMode.Update)
+            MyDatabase.ExecuteNonQuery(builder.ToSql.Replace(vbCrLf, " "), DravaLia.EnumType.DbExecuteMode.Update)
             MyDatabase.ClearProperties()
         End Sub
 
@@ -100,7 +100,7 @@ Namespace Manager.DatabaseEntityManagerBase
             builder.AddSqlLine(" Order By")
             builder.AddSqlLine("       TABLE_NAME")
             MyDatabase.AddBindInfo(builder)
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, EnumType.DbExecuteMode.Reader)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Reader)
                 ' No rows gives an empty list, never Nothing.
                 If Not (dataReader.HasRows) Then
                     Return result
@@ -118,7 +118,7 @@ Namespace Manager.DatabaseEntityManagerBase
             builder.Clear()
             ' The name is inserted as text because a table name cannot be bound.
             builder.AddSqlLine("Truncate Table " & tblName)
-            Return MyDatabase.ExecuteNonQuery(builder.ToSql, EnumType.DbExecuteMode.Update)
+            Return MyDatabase.ExecuteNonQuery(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Update)
         End Function
         ''' <summary>
         ''' 出荷場情報　荷出日を取得する。
@@ -134,7 +134,7 @@ Namespace Manager.DatabaseEntityManagerBase
             builder.AddSqlLine("offset 0")
             builder.AddSqlLine("limit 1")
             MyDatabase.AddBindInfo(builder)
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, EnumType.DbExecuteMode.Reader)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Reader)
                 If Not (dataReader.HasRows) Then
                     ret = String.Empty
                     Return ret
@@ -151,7 +151,7 @@ Namespace Manager.DatabaseEntityManagerBase
         Public Function HasRowBySql(ByVal sql As String) As Boolean
             ' Any statement can be passed. Only whether it yields a row is checked, and the reader
             ' is closed on return.
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(sql, EnumType.DbExecuteMode.Update)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(sql, DravaLia.EnumType.DbExecuteMode.Update)
                 If Not (dataReader.HasRows) Then
                     Return False
                 Else
@@ -165,7 +165,7 @@ Namespace Manager.DatabaseEntityManagerBase
         ''' </summary>
         Public Sub ExecuteSql(ByVal sql As String)
             ' The affected row count is discarded.
-            Dim retVal As Integer = MyDatabase.ExecuteNonQuery(sql, EnumType.DbExecuteMode.Update)
+            Dim retVal As Integer = MyDatabase.ExecuteNonQuery(sql, DravaLia.EnumType.DbExecuteMode.Update)
         End Sub
         ''' <summary>
         ''' 出荷場情報　発生日（入荷予定日）を取得する。
@@ -179,7 +179,7 @@ Namespace Manager.DatabaseEntityManagerBase
             builder.AddSqlLine("  FROM m_eigyosho")
 
             MyDatabase.AddBindInfo(builder)
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, EnumType.DbExecuteMode.Reader)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Reader)
                 If Not (dataReader.HasRows) Then
                     ret = String.Empty
                     Return ret
@@ -202,7 +202,7 @@ Namespace Manager.DatabaseEntityManagerBase
             ' numbers are normal.
             builder.AddSqlLine("SELECT nextval('" & seqName & "') AS VAL")
             Dim returnValue As Integer
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, EnumType.DbExecuteMode.Reader)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Reader)
                 If dataReader.HasRows Then
                     dataReader.Read()
                     returnValue = dataReader.ItemInt("VAL")
@@ -230,7 +230,7 @@ Namespace Manager.DatabaseEntityManagerBase
             builder.AddSqlBind(" WHERE hanyo_code = ", ":P_HANYO_CODE", strHanyoCode)
 
             MyDatabase.AddBindInfo(builder)
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, EnumType.DbExecuteMode.Reader)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(builder.ToSql, DravaLia.EnumType.DbExecuteMode.Reader)
                 If Not (dataReader.HasRows) Then
                     Return hanyoKey
                 End If
@@ -245,7 +245,7 @@ Namespace Manager.DatabaseEntityManagerBase
         End Function
 
         Public Sub OutputCsvBySql(ByVal path As String, ByVal sql As String, Optional ByVal head As Boolean = False)
-            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(sql, EnumType.DbExecuteMode.Reader)
+            Using dataReader As AbstractDataReader = MyDatabase.ExecuteReader(sql, DravaLia.EnumType.DbExecuteMode.Reader)
                 Using writer As New ExportCsvWriter
                     writer.IsEncircle = False
                     ' The file is opened before the row check, so an empty result still opens the

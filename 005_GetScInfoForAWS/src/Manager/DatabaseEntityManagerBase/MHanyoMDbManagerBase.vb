@@ -74,7 +74,7 @@ Namespace Manager.DatabaseEntityManagerBase
             ' The bind values are registered with the database manager before executing, and the
             ' delete runs in Transaction mode. The result is what ExecuteNonQuery returns.
             MyDatabase.AddBindInfo(sql)
-            Return MyDatabase.ExecuteNonQuery(sql.ToSql(), EnumType.DbExecuteMode.Transaction)
+            Return MyDatabase.ExecuteNonQuery(sql.ToSql(), DravaLia.EnumType.DbExecuteMode.Transaction)
         End Function
 
         Public Overridable Function ReadEntityKey(hanyoCode As String, hanyoKey As Decimal, isLock As Boolean) As entityType
@@ -118,7 +118,7 @@ Namespace Manager.DatabaseEntityManagerBase
             sql.AddSqlBind(" Where hanyo_code = ", ":P_hanyo_code", hanyoCode)
             sql.AddSqlBind("   And hanyo_key = ", ":P_hanyo_key", hanyoKey)
             MyDatabase.AddBindInfo(sql)
-            Return MyDatabase.ExecuteNonQuery(sql.ToSql(), EnumType.DbExecuteMode.Transaction)
+            Return MyDatabase.ExecuteNonQuery(sql.ToSql(), DravaLia.EnumType.DbExecuteMode.Transaction)
         End Function
 
         ''' <summary>
@@ -359,7 +359,7 @@ Namespace Manager.DatabaseEntityManagerBase
             sql.AddSqlLine(sqlWhere)
 
             Dim count As Integer
-            Using reader As AbstractDataReader = MyDatabase.ExecuteReader(sql.ToSql(), EnumType.DbExecuteMode.Normal)
+            Using reader As AbstractDataReader = MyDatabase.ExecuteReader(sql.ToSql(), DravaLia.EnumType.DbExecuteMode.Normal)
                 ' count stays 0 if no row is returned.
                 While reader.Read()
                     count = reader.ItemInt("COUNT")
