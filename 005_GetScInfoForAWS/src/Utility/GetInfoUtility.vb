@@ -59,7 +59,7 @@ Namespace Utility
         Public Function CreateWorkFolder(ByVal workFolderBase As String) As Boolean
             Dim result As Boolean = False
             Dim WkfGet As String
-            WkfGet = workFolderBase + "\GetInfo_" + DateTime.Now.ToString("yyyyMMddHHmmss")
+            WkfGet = Path.Combine(workFolderBase, "GetInfo_" + DateTime.Now.ToString("yyyyMMddHHmmss"))
             System.IO.Directory.CreateDirectory(WkfGet)
 
             WorkFolder = WkfGet
@@ -142,7 +142,7 @@ Namespace Utility
             Dim ocWorkDir As String
 
             If WorkFolder IsNot Nothing Then
-                ocWorkDir = WorkFolder & "\" & outFolderName
+                ocWorkDir = Path.Combine(WorkFolder, outFolderName)
                 System.IO.Directory.CreateDirectory(ocWorkDir)
 
                 wkFilename = Me.replacePath(wkFilename)
@@ -217,7 +217,7 @@ Namespace Utility
                     Call WriteText(outFilename, OutStr)
                 End If
 
-                myProcess.WaitForExit(0)  'プロセスが終了するまで0時間待機
+                myProcess.WaitForExit()  'プロセスが終了するまで待機
 
             End Using
 
@@ -257,8 +257,8 @@ Namespace Utility
             If WorkFolder IsNot Nothing Then
 
 
-                strZipFullPath = Path.GetDirectoryName(WorkFolder) & "\" & Path.GetFileName(WorkFolder) & ".lzh"
-                execShell("lha32", "a " & strZipFullPath & " -x -r " & WorkFolder & "\", "")
+                strZipFullPath = Path.Combine(Path.GetDirectoryName(WorkFolder), Path.GetFileName(WorkFolder) & ".lzh")
+                execShell("lha32", "a " & strZipFullPath & " -x -r " & WorkFolder & Path.DirectorySeparatorChar, "")
             End If
 
             Return strZipFullPath
@@ -305,7 +305,7 @@ Namespace Utility
                     .Append("-d " & SharedInfo.DbName)
                     .Append(" ")
 
-                    .Append("-L " & WorkFolder & "\" & outFilename)
+                    .Append("-L " & Path.Combine(WorkFolder, outFilename))
                 End With
                 strArgsPsql.ToString()
 
@@ -337,7 +337,7 @@ Namespace Utility
                 Dim CsvPathHalf As String              'インストール環境からの相対的なパス
 
                 'DBデータをCSVへ
-                CsvPathHalf = SharedInfo.SetWkEntityScInfoConfigFile.DPath & "\CsvWork\" & outCSV
+                CsvPathHalf = Path.Combine(SharedInfo.SetWkEntityScInfoConfigFile.DPath, "CsvWork", outCSV)
                 If Not Directory.Exists(SharedInfo.SetWkEntityScInfoConfigFile.DPath & "\CsvWork\") Then
                     Directory.CreateDirectory(SharedInfo.SetWkEntityScInfoConfigFile.DPath & "\CsvWork\")
                 End If
