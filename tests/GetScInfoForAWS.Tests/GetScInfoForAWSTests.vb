@@ -63,7 +63,7 @@ Public Class GetScInfoForAWSTests
         File.WriteAllText(Path.Combine(src, "marker.txt"), "m")
         Dim bucket = NewBucket({Def("steps.xml", "0")},
                                Impl("steps.xml", "sql", "select name from t_info", "sql_info.txt", "dir", src, "dir.txt",
-                                    "copy", Path.Combine(src, "marker.txt"), "copy.txt", "ver", exe, "ver.txt", "shell", "echo hello", "shell.txt"))
+                                    "copy", Path.Combine(src, "marker.txt"), "copy.txt", "ver", exe, "ver.txt", "shell", "echo hello", "shell.txt", "datacopy", "t_info", "datacopy.txt"))
         WriteSettings(bucket, dpath)
         Dim msgs = RunMain(Sub(f)
                                If TypeOf f Is Bond720 Then Ctl(Of Button)(f, "btnRun").PerformClick() : f.Close()
@@ -76,7 +76,19 @@ Public Class GetScInfoForAWSTests
         Assert.Equal("m", File.ReadAllText(Path.Combine(work, "copy", "marker.txt")))
         Assert.Contains("FileVersion : " & FileVersionInfo.GetVersionInfo(exe).FileVersion, out("ver.txt"))
         Assert.Contains("hello", out("shell.txt"))
+        Assert.Equal("abc", out("t_info.csv").Trim())
         Assert.Single(Uploaded(bucket))
+    End Sub
+
+    <Fact>
+    Public Sub ManualRunReportsWhatStopsIt()
+        Dim run As Action(Of Form) = Sub(f)
+                                         If TypeOf f Is Bond720 Then Ctl(Of Button)(f, "btnRun").PerformClick() : f.Close()
+                                     End Sub
+        WriteSettings("b", NewFolder(), "DbPort=1")
+        Assert.Equal({"指定されたDBに接続できませんでした。設定内容を確認してください。"}, RunMain(run))
+        WriteSettings("getinfo-no-such-bucket", NewFolder())
+        Assert.Equal({"AWS接続処理で問題が発生しました。"}, RunMain(run))
     End Sub
 
     <Fact>
