@@ -72,10 +72,9 @@ Public Module Drivers
         Box(DialogResult.Yes)
         Box(DialogResult.OK)
 
-        HoldShift(f, True)
-        Press(f, "btnSettings")
+        Press(f, "btnSettings", True)
         Dim p = Find("Bond901")
-        HoldShift(f, False)
+        Ui(f, Sub() HoldShift(False))
         Dim today = Date.Today
         Ui(p, Sub() Ctl(p, "txtPassword").Text = Weekday(today, FirstDayOfWeek.Sunday).ToString() & StrReverse(today.ToString("yyyyMMdd")))
         Press(p, "btnOK")
@@ -117,7 +116,7 @@ Public Module Drivers
                 ' the list changed while it was read
             End Try
             If Now > limit Then
-                Out("TIMEOUT", what)
+                Out("TIMEOUT", what & ": " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(x) $"{x.Name}/{x.GetType().Name}/{x.Text}/{x.Visible}")))
                 Environment.Exit(99)
             End If
             Thread.Sleep(100)
@@ -151,18 +150,33 @@ Public Module Drivers
         c.Invoke(a)
     End Sub
 
-    ''' <summary>Clicks a button without waiting for what the click opens.</summary>
-    Private Sub Press(f As Form, name As String)
-        f.BeginInvoke(New Action(Sub() CType(Ctl(f, name), Button).PerformClick()))
+    ''' <summary>
+    ''' Clicks a button (with Shift held if asked) without waiting for what the click opens, once it can
+    ''' be clicked (a form is disabled while a dialog it opened is still closing).
+    ''' </summary>
+    Private Sub Press(f As Form, name As String, Optional shift As Boolean = False)
+        Dim b = CType(Ctl(f, name), Button)
+        Do
+            Dim done As New ManualResetEventSlim(False), ok As Boolean = False
+            f.BeginInvoke(New Action(Sub()
+                                         ok = b.CanSelect
+                                         done.Set()
+                                         If ok Then
+                                             If shift Then HoldShift(True)
+                                             b.PerformClick()
+                                         End If
+                                     End Sub))
+            done.Wait()
+            If ok Then Return
+            Thread.Sleep(100)
+        Loop
     End Sub
 
-    ''' <summary>Holds or releases Shift in the keyboard state Mono's X11 driver keeps (Control.ModifierKeys).</summary>
-    Private Sub HoldShift(f As Form, down As Boolean)
-        Ui(f, Sub()
-                  Dim keyboard = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-                  Dim table = CType(keyboard.GetType().GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(keyboard), Byte())
-                  table(Keys.ShiftKey) = If(down, CByte(&H80), CByte(0))
-              End Sub)
+    ''' <summary>Holds or releases Shift in the keyboard state Mono's X11 driver keeps (Control.ModifierKeys); on the UI thread.</summary>
+    Private Sub HoldShift(down As Boolean)
+        Dim keyboard = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim table = CType(keyboard.GetType().GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(keyboard), Byte())
+        table(Keys.ShiftKey) = If(down, CByte(&H80), CByte(0))
     End Sub
 
 End Module

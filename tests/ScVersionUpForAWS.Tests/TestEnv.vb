@@ -175,6 +175,7 @@ Friend Module TestEnv
             End If
             p.WaitForExit()
             output = lines
+            If p.ExitCode = 99 Then Throw New TimeoutException("The driver waited in vain: " & String.Join(" / ", lines))
             ' an exit code is one byte here: -1 arrives as 255
             Return If(p.ExitCode > 127, p.ExitCode - 256, p.ExitCode)
         End Using

@@ -8,9 +8,14 @@ Imports Xunit
 ''' updater window's jobs (update, postpone, exit, settings).
 ''' </summary>
 Public Class UpdaterTests
+    Implements IDisposable
 
     Public Sub New()
         Reset()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(Root, True)
     End Sub
 
     <Fact>
