@@ -152,10 +152,13 @@ Public Module Drivers
 
     ''' <summary>
     ''' Clicks a button (with Shift held if asked) without waiting for what the click opens, once it can
-    ''' be clicked (a form is disabled while a dialog it opened is still closing).
+    ''' be clicked (a form is disabled while a dialog it opened is still closing) and a moment later.
     ''' </summary>
     Private Sub Press(f As Form, name As String, Optional shift As Boolean = False)
         Dim b = CType(Ctl(f, name), Button)
+        ' a dialog just answered may still be unwinding its own message loop; a click handled inside
+        ' it can close the window without ending Application.Run under Mono
+        Thread.Sleep(300)
         Do
             Dim done As New ManualResetEventSlim(False), ok As Boolean = False
             f.BeginInvoke(New Action(Sub()
