@@ -7,6 +7,7 @@ Public Class Bond803
     ''' </summary>
     Private Const FILE_NAME_DUMP As String = "SlipPrintSystem.dmp.gz"
     Private Const FILE_NAME_LOG As String = "SlipPrintSystem.log"
+    Private Const FILE_NAME_LOG_RESTORE As String = "SlipPrintSystemRestore.log"
 
     Private _isAuto As Boolean = False
 
@@ -160,6 +161,30 @@ Public Class Bond803
 
     ' DBリカバリ処理
     Private Sub DbRestore()
+        If Not ErrorCheckExport() Then
+            If Me.IsMyError Then
+                Me.MyErrorShow()
+            End If
+            Exit Sub
+        End If
+
+        ' バックアップが書いたダンプから復元します
+        Using frmWait As New Bond803Bkup With {
+                .SharedInfo = SharedInfo,
+                .ExportPath = txtExport.Text,
+                .FileNameDump = FILE_NAME_DUMP,
+                .FileNameLog = FILE_NAME_LOG_RESTORE,
+                .IsRestore = True
+            }
+            frmWait.ShowDialogHide(Me)
+        End Using
+
+        '値を保持します
+        Me.fbdDump.SaveFolderSetting()
+
+        '最初の入力エリアへカーソルを移動
+        Me.Activate()
+        Me.InputAreaMoveFirst()
     End Sub
 
     '不要エリア回収処理
