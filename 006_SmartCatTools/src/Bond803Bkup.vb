@@ -63,14 +63,12 @@ Public Class Bond803Bkup
     Private Sub DbExecute()
         Dim pgpassSv As String = PostgresUtility.OutputPgpass(SharedInfo)
         Try
-            'PostgresUtility が書いたパスワードファイル（MONO_IOMAP では "\" が区切りになる。Windows 以外では所有者のみ読めないと使われない）
-            Dim pgpassPath As String = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\postgresql\pgpass.conf"
+            'PostgresUtility が書いたパスワードファイル（Windows 以外では所有者のみ読めないと使われない）
+            Dim pgpassPath As String = ToolPath(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\postgresql\pgpass.conf")
             If Path.DirectorySeparatorChar = "/"c Then
-                If File.Exists(pgpassPath.Replace("\"c, "/"c)) Then
-                    pgpassPath = pgpassPath.Replace("\"c, "/"c)
-                End If
                 chmod(pgpassPath, &H180UI)
             End If
+            Dim dumpPath As String = Path.Combine(ToolPath(ExportPath), FileNameDump)
 
             Dim startInfo As New ProcessStartInfo With {
                 .UseShellExecute = False,
@@ -80,10 +78,10 @@ Public Class Bond803Bkup
             Dim connArgs As String = String.Format("-w -v -h {0} -p {1} -U {2}", SharedInfo.DbAddress, SharedInfo.DbPort, SharedInfo.DbUserName)
             If IsRestore Then
                 startInfo.FileName = If(File.Exists(Postgres.PATH_PG_RESTORE), Postgres.PATH_PG_RESTORE, Postgres.EXEC_PG_RESTORE)
-                startInfo.Arguments = String.Format("{0} -c --if-exists -d {1} ""{2}""", connArgs, SharedInfo.DbName, Path.Combine(ExportPath, FileNameDump))
+                startInfo.Arguments = String.Format("{0} -c --if-exists -d {1} ""{2}""", connArgs, SharedInfo.DbName, dumpPath)
             Else
                 startInfo.FileName = If(File.Exists(Postgres.PATH_PG_DUMP), Postgres.PATH_PG_DUMP, Postgres.EXEC_PG_DUMP)
-                startInfo.Arguments = String.Format("{0} -Fc -f ""{1}"" {2}", connArgs, Path.Combine(ExportPath, FileNameDump), SharedInfo.DbName)
+                startInfo.Arguments = String.Format("{0} -Fc -f ""{1}"" {2}", connArgs, dumpPath, SharedInfo.DbName)
             End If
             startInfo.EnvironmentVariables("PGPASSFILE") = pgpassPath
             LogMessageUtility.InfoLineMessage(Me.Text & " 開始：" & startInfo.FileName & " " & startInfo.Arguments, False)
@@ -100,5 +98,16 @@ Public Class Bond803Bkup
             PostgresUtility.DeletePgpass(pgpassSv)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' 外部プログラムに渡すパス：MONO_IOMAP では "\" が区切りとして扱われ、ファイルは "/" の形のパスにあるため、その形があればそれを返します。
+    ''' </summary>
+    Private Shared Function ToolPath(ByVal p As String) As String
+        Dim unixPath As String = p.Replace("\"c, "/"c)
+        If Path.DirectorySeparatorChar = "/"c AndAlso (File.Exists(unixPath) OrElse Directory.Exists(unixPath)) Then
+            Return unixPath
+        End If
+        Return p
+    End Function
 
 End Class

@@ -9,22 +9,22 @@ Imports SmartCatTools.Utility
 ''' Part 2 surroundings: a database of its own on the local PostgreSQL with the shipped schema,
 ''' reached through connect2.txt as the program does (MyDataBaseManager.MyOpen), and a folder of its own.
 ''' </summary>
-Friend Module Part2Env
+Friend NotInheritable Class Part2Env
     Friend Const DbName As String = "scverup_part2"
-    Friend ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "scverup2-" & Guid.NewGuid().ToString("N").Substring(0, 8))
+    Friend Shared ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "scverup2-" & Guid.NewGuid().ToString("N").Substring(0, 8))
 
-    Private Function Env(name As String, def As String) As String
+    Private Shared Function Env(name As String, def As String) As String
         Return If(Environment.GetEnvironmentVariable(name), def)
     End Function
 
-    Private Function Connect(db As String) As NpgsqlConnection
+    Private Shared Function Connect(db As String) As NpgsqlConnection
         Dim c As New NpgsqlConnection($"Host={Env("SC_PGHOST", "127.0.0.1")};Port={Env("SC_PGPORT", "5432")};Database={db};Username={Env("SC_PGUSER", "scmain")};Password={Env("SC_PGPASSWORD", "scmain")};Pooling=false")
         c.Open()
         Return c
     End Function
 
     ''' <summary>A fresh database with the shipped schema, and the program's shared information opened on it.</summary>
-    Function NewSharedInfo() As SharedInformation
+    Shared Function NewSharedInfo() As SharedInformation
         Using c = Connect(Env("SC_PGDATABASE", "scmain")), cmd As New NpgsqlCommand($"DROP DATABASE IF EXISTS {DbName} WITH (FORCE); CREATE DATABASE {DbName}", c)
             cmd.ExecuteNonQuery()
         End Using
@@ -48,7 +48,7 @@ Friend Module Part2Env
     End Function
 
     ''' <summary>Runs SQL on the part 2 database and returns the first value; values are bound as @p0, @p1, ...</summary>
-    Function Db(text As String, ParamArray values() As Object) As Object
+    Shared Function Db(text As String, ParamArray values() As Object) As Object
         Using c = Connect(DbName), cmd As New NpgsqlCommand(text, c)
             For i = 0 To values.Length - 1
                 cmd.Parameters.AddWithValue("p" & i, values(i))
@@ -58,11 +58,11 @@ Friend Module Part2Env
     End Function
 
     ''' <summary>Presses a key on the form as the user does (the F-key buttons listen to the form's KeyDown).</summary>
-    Sub PressKey(f As Form, key As Keys)
+    Shared Sub PressKey(f As Form, key As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {New KeyEventArgs(key)})
         Application.DoEvents()
     End Sub
-End Module
+End Class
 
 ''' <summary>
 ''' While alive, answers the modal windows that appear: a message box gets the answer the function
