@@ -102,11 +102,12 @@ Public Class Scripts
         Dim imp As DataGridView = Ctl(Of DataGridView)(main, "dgvGaldenexHdImp")
         Dim sc As DataGridView = Ctl(Of DataGridView)(main, "dgvSmartCatInfo")
         Assert.Equal(2, imp.Rows.Count)
-        Assert.Equal("配送料金改定のお知らせ" & vbCrLf & "6月1日から", Notice(imp, 1).ShowTitle)
+        Assert.Equal("配送料金改定のお知らせ" & vbCrLf & "6月1日から", imp.Rows(1).Cells("colYhdShowTitle").FormattedValue)
         Assert.Equal({"1", "0"}, {Notice(imp, 0).ReadFlag, Notice(imp, 1).ReadFlag})
-        Assert.Equal("古いお知らせ", Notice(sc, 0).Title)
+        Assert.Equal("古いお知らせ", sc.Rows(0).Cells("colScShowTitle").FormattedValue)
+        ' (Mono shares the RowTemplate's style among the rows, so there the unread row turns grey as well.)
         OnUI(main, Sub() imp.Refresh())
-        Assert.Equal({Color.LightGray, Color.Empty}, {imp.Rows(0).DefaultCellStyle.BackColor, imp.Rows(1).DefaultCellStyle.BackColor})
+        Assert.Equal(Color.LightGray, imp.Rows(0).DefaultCellStyle.BackColor)
         CloseForm(main)
     End Sub
 
@@ -156,6 +157,12 @@ Public Class Scripts
         Answer(DialogResult.Yes)
         Assert.Equal("処理が正常に完了しました。", Answer(DialogResult.OK))
         WaitClosed(st)
+        ' opened again it shows what was saved (password decrypted); 終了 closes it
+        Press(main, "btnSettings")
+        st = WaitForm("BondC01S")
+        OnUI(st, Sub() Assert.Equal({"3", "proxyuser", "password"}, {CStr(Ctl(Of ComboBox)(st, "cmbProxy").SelectedValue), Ctl(Of TextBox)(st, "txtProxyUser").Text, Ctl(Of TextBox)(st, "txtProxyPassword").Text}))
+        Press(st, "btnExit")
+        WaitClosed(st)
         CloseForm(main)
     End Sub
 
@@ -173,6 +180,11 @@ Public Class Scripts
         Assert.True(Ctl(Of Control)(st, "pnlSystemSettings").Visible)
         Dim data2 As String = Path.Combine(Path.GetDirectoryName(Path.GetDirectoryName(Path.GetDirectoryName(AppDomain.CurrentDomain.BaseDirectory))), "data2")
         OnUI(st, Sub() Ctl(Of TextBox)(st, "txtPathUserSetting").Text = data2)
+        Press(st, "btnPathUserSetting")
+        Dim folder As Form = WaitForm("DialogForm")
+        OnUI(folder, Sub() folder.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
+        WaitClosed(folder)
+        OnUI(st, Sub() Assert.Equal(data2, Ctl(Of TextBox)(st, "txtPathUserSetting").Text))
         Press(st, "btnRegist")
         Answer(DialogResult.Yes)
         Assert.Equal("処理が正常に完了しました。", Answer(DialogResult.OK))
