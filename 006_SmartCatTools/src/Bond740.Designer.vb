@@ -224,6 +224,7 @@ Partial Class Bond740
         Me.dgvReleaseList.AutoGenerateColumns = False
         Me.dgvReleaseList.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvReleaseList.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colReleaseSeq, Me.colReleaseDate, Me.colVersion, Me.colComment, Me.colStatus, Me.colPatchKey})
+        Me.bdsReleaseList.DataSource = GetType(SmartCatTools.Entity.WorkEntity.WkEntityPatch)
         Me.dgvReleaseList.DataSource = Me.bdsReleaseList
         Me.dgvReleaseList.Location = New System.Drawing.Point(11, 321)
         Me.dgvReleaseList.MyDefaultCellStyleReadOnly.BackColor = System.Drawing.Color.Gainsboro
@@ -341,6 +342,7 @@ Partial Class Bond740
         Me.dgvDbSession.AutoGenerateColumns = False
         Me.dgvDbSession.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvDbSession.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colPid, Me.colClientAddr, Me.colBackendStart, Me.colDatName, Me.colUseName, Me.colApplicationName})
+        Me.bdsDbSession.DataSource = GetType(SmartCatTools.Entity.BoundaryEntity.BnEntity740DbSession)
         Me.dgvDbSession.DataSource = Me.bdsDbSession
         Me.dgvDbSession.Location = New System.Drawing.Point(11, 251)
         Me.dgvDbSession.MultiSelect = False

@@ -96,7 +96,7 @@ Public Module Drivers
             Out(name, Ui(f, Function() Ctl(f, name).Text))
         Next
         Out("btnExceute", Ui(f, Function() Ctl(f, "btnExceute").Enabled.ToString()))
-        Out("dgvReleaseList", Ui(f, Function() String.Join(",", CType(Ctl(f, "dgvReleaseList"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CallByName(r.DataBoundItem, "ReleaseSeq", CallType.Get)))))
+        Out("dgvReleaseList", Ui(f, Function() String.Join(",", CType(Ctl(f, "dgvReleaseList"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colReleaseSeq").Value))))
         Out("dgvDbSession", Ui(f, Function() CType(Ctl(f, "dgvDbSession"), DataGridView).Rows.Count.ToString()))
     End Sub
 
