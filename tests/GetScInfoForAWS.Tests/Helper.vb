@@ -16,7 +16,7 @@ Imports Npgsql
 Friend Module Helper
     Friend ReadOnly ExeDir As String = Path.GetDirectoryName(GetType(GetScInfoForAWS.Bond720).Assembly.Location)
     Friend ReadOnly S3 As New AmazonS3Client("testing", "testing", New AmazonS3Config())
-    Friend ReadOnly Db As String = "getinfo_" & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Friend ReadOnly Db As String = "getinfo_test"
     Private _ready As Boolean
 
     <DllImport("libc")> Private Function umask(mask As Integer) As Integer
@@ -29,6 +29,7 @@ Friend Module Helper
         Environment.SetEnvironmentVariable("PATH", Path.Combine(root, "stubs", "WindowsCommands") & ":" & Environment.GetEnvironmentVariable("PATH"))
         Environment.SetEnvironmentVariable("PGPASSFILE", Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "/postgresql/pgpass.conf")
         umask(&H3F) ' psql reads only a password file that others cannot read
+        Sql(Env("SC_PGDATABASE"), "DROP DATABASE IF EXISTS " & Db)
         Sql(Env("SC_PGDATABASE"), "CREATE DATABASE " & Db)
         Sql(Db, File.ReadAllText(Path.Combine(ExeDir, "Sql", "m_hanyo_m.sql")) & ";CREATE TABLE t_info (name varchar(10)); INSERT INTO t_info VALUES ('abc')")
         _ready = True
