@@ -306,6 +306,7 @@ Partial Class Bond740
         Me.dgvLogs.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgvLogs.ColumnHeadersVisible = False
         Me.dgvLogs.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colLog})
+        Me.bdsLogs.DataSource = GetType(System.Collections.Generic.KeyValuePair(Of String, String))
         Me.dgvLogs.DataSource = Me.bdsLogs
         Me.dgvLogs.Location = New System.Drawing.Point(11, 418)
         Me.dgvLogs.MyDefaultCellStyleReadOnly.BackColor = System.Drawing.Color.Gainsboro

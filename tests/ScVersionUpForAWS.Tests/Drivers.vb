@@ -39,7 +39,7 @@ Public Module Drivers
         Box(DialogResult.Yes)
         Box(DialogResult.OK, 300)
         Report(f)
-        Out("dgvLogs", Ui(f, Function() String.Join("|", CType(Ctl(f, "dgvLogs"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CallByName(r.DataBoundItem, "Value", CallType.Get)))))
+        Out("dgvLogs", Ui(f, Function() String.Join("|", CType(Ctl(f, "dgvLogs"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colLog").Value))))
         Press(f, "btnExit")
         AnswerBoxes()
     End Sub
