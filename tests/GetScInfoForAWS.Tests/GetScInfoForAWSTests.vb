@@ -58,6 +58,18 @@ Public Class GetScInfoForAWSTests
     End Sub
 
     <Fact>
+    Public Sub AutoRunWithTheSystemProxyReachesS3()
+        ' No system proxy here: types 1 (system proxy) and 3 (its user and password) connect directly.
+        Dim bucket = NewBucket({Def("p.xml", "9")}, Impl("p.xml", "shell", "echo p", "p.txt"))
+        WriteSettings(bucket, NewFolder(), "ProxyAuthType=1")
+        Assert.Equal(0, RunAuto())
+        Assert.Single(Uploaded(bucket))
+        WriteSettings(bucket, NewFolder(), "ProxyAuthType=3", "ProxyUser=user", "ProxyPassword=" & New WkEntityProxySettingFile With {.SetProxyPassword = "pass"}.ProxyPassword)
+        Assert.Equal(0, RunAuto())
+        Assert.Equal(2, Uploaded(bucket).Count)
+    End Sub
+
+    <Fact>
     Public Sub ManualRunWritesEachStepKindsOutput()
         Dim dpath = NewFolder(), src = NewFolder(), exe = Path.Combine(ExeDir, "GetScInfoForAWS.exe")
         File.WriteAllText(Path.Combine(src, "marker.txt"), "m")

@@ -231,16 +231,16 @@ Namespace MyApplication
                         }
                         ' Code "1" uses the system proxy with whatever credentials it already
                         ' carries. If neither the system proxy nor the default proxy is a
-                        ' WebProxy, no proxy host is set.
+                        ' WebProxy with an address, no proxy host is set.
                         defaultProxy = WebRequest.GetSystemWebProxy()
-                        If TypeOf defaultProxy Is WebProxy Then
+                        If TypeOf defaultProxy Is WebProxy AndAlso DirectCast(defaultProxy, WebProxy).Address IsNot Nothing Then
                             Dim wproxy As WebProxy = DirectCast(defaultProxy, WebProxy)
                             awsS3Config.ProxyHost = wproxy.Address.Host
                             awsS3Config.ProxyPort = wproxy.Address.Port
                             awsS3Config.ProxyCredentials = wproxy.Credentials
                         Else
                             defaultProxy = WebRequest.DefaultWebProxy
-                            If TypeOf defaultProxy Is WebProxy Then
+                            If TypeOf defaultProxy Is WebProxy AndAlso DirectCast(defaultProxy, WebProxy).Address IsNot Nothing Then
                                 Dim wproxy As WebProxy = DirectCast(defaultProxy, WebProxy)
                                 awsS3Config.ProxyHost = wproxy.Address.Host
                                 awsS3Config.ProxyPort = wproxy.Address.Port
@@ -258,7 +258,7 @@ Namespace MyApplication
                         ' Code "2" sends the logged-on Windows user's credentials. When the
                         ' default proxy is used, its credentials change for the whole process.
                         defaultProxy.Credentials = CredentialCache.DefaultNetworkCredentials
-                        If TypeOf defaultProxy Is WebProxy Then
+                        If TypeOf defaultProxy Is WebProxy AndAlso DirectCast(defaultProxy, WebProxy).Address IsNot Nothing Then
                             Dim wproxy As WebProxy = DirectCast(defaultProxy, WebProxy)
                             awsS3Config.ProxyHost = wproxy.Address.Host
                             awsS3Config.ProxyPort = wproxy.Address.Port
@@ -266,7 +266,7 @@ Namespace MyApplication
                         Else
                             defaultProxy = WebRequest.DefaultWebProxy
                             defaultProxy.Credentials = CredentialCache.DefaultNetworkCredentials
-                            If TypeOf defaultProxy Is WebProxy Then
+                            If TypeOf defaultProxy Is WebProxy AndAlso DirectCast(defaultProxy, WebProxy).Address IsNot Nothing Then
                                 Dim wproxy As WebProxy = DirectCast(defaultProxy, WebProxy)
                                 awsS3Config.ProxyHost = wproxy.Address.Host
                                 awsS3Config.ProxyPort = wproxy.Address.Port
@@ -284,7 +284,7 @@ Namespace MyApplication
                         ' Code "3" sends the entered user name and password to the proxy, with the
                         ' same fallback to the default proxy.
                         defaultProxy.Credentials = New NetworkCredential(ProProxyUserName, ProProxyPassword)
-                        If TypeOf defaultProxy Is WebProxy Then
+                        If TypeOf defaultProxy Is WebProxy AndAlso DirectCast(defaultProxy, WebProxy).Address IsNot Nothing Then
                             Dim wproxy As WebProxy = DirectCast(defaultProxy, WebProxy)
                             awsS3Config.ProxyHost = wproxy.Address.Host
                             awsS3Config.ProxyPort = wproxy.Address.Port
@@ -292,7 +292,7 @@ Namespace MyApplication
                         Else
                             defaultProxy = WebRequest.DefaultWebProxy
                             defaultProxy.Credentials = New NetworkCredential(ProProxyUserName, ProProxyPassword)
-                            If TypeOf defaultProxy Is WebProxy Then
+                            If TypeOf defaultProxy Is WebProxy AndAlso DirectCast(defaultProxy, WebProxy).Address IsNot Nothing Then
                                 Dim wproxy As WebProxy = DirectCast(defaultProxy, WebProxy)
                                 awsS3Config.ProxyHost = wproxy.Address.Host
                                 awsS3Config.ProxyPort = wproxy.Address.Port
