@@ -44,7 +44,11 @@ Public Class GetScInfoForAWSTests
         Dim bucket = NewBucket({Def("a.xml", "0"), Def("b.xml", "1", "1"), Def("c.xml", "9")},
                                Impl("a.xml", "shell", "echo a", "a.txt"), Impl("b.xml", "shell", "echo b", "b.txt"), Impl("c.xml", "shell", "echo c", "c.txt"))
         WriteSettings(bucket, NewFolder())
+        Dim log = Path.Combine(ExeDir, "log", Today.ToString("yyyyMMdd") & "-TRC.log")
+        If File.Exists(log) Then File.Delete(log)
         Assert.Equal(0, RunAuto())
+        ' The shipped LogWriter.Config.xml: the start is in the day's log beside the program.
+        Assert.Contains("管理情報収集ツール（AWS）起動処理を開始しました。", File.ReadAllText(log, Encoding.GetEncoding("shift_jis")))
         Dim first = Uploaded(bucket).Single()
         Assert.Matches("^ul/GetInfo_\d{14}\.lzh$", first.Key)
         Assert.All({"a.txt", "b.txt", "c.txt"}, Sub(n) Assert.Contains(n, first.Value))
@@ -75,21 +79,21 @@ Public Class GetScInfoForAWSTests
         File.WriteAllText(Path.Combine(src, "marker.txt"), "m")
         Dim bucket = NewBucket({Def("steps.xml", "0")},
                                Impl("steps.xml", "sql", "select name from t_info", "sql_info.txt", "dir", src, "dir.txt",
-                                    "copy", Path.Combine(src, "marker.txt"), "copy.txt", "ver", exe, "ver.txt", "shell", "echo hello", "shell.txt", "datacopy", "t_info", "datacopy.txt"))
+                                    "copy", Path.Combine(src, "marker.txt"), "copy.txt", "ver", "%Apath%/GetScInfoForAWS.exe", "ver.txt", "shell", "echo hello", "shell.txt", "datacopy", "t_info", "datacopy.txt"))
         WriteSettings(bucket, dpath)
         Dim msgs = RunMain(Sub(f)
                                If TypeOf f Is Bond720 Then Ctl(Of Button)(f, "btnRun").PerformClick() : f.Close()
                            End Sub)
         Assert.Equal({Done}, msgs)
-        Dim work = Directory.GetDirectories(Path.Combine(dpath, "GETINFO_AUTO"), "GetInfo_*").Single()
-        Dim out = Function(name As String) File.ReadAllText(Path.Combine(work, name), Encoding.GetEncoding("shift_jis"))
+        ' The outputs are in the uploaded archive; the work folder is gone.
+        Assert.Empty(Directory.GetDirectories(Path.Combine(dpath, "GETINFO_AUTO"), "GetInfo_*"))
+        Dim out = Uploaded(bucket).Single().Value
         Assert.Matches("<抽出結果>\s+name\s+-+\s+abc", out("sql_info.txt"))
         Assert.Contains("marker.txt", out("dir.txt"))
-        Assert.Equal("m", File.ReadAllText(Path.Combine(work, "copy", "marker.txt")))
+        Assert.Equal("m", out("copy\marker.txt"))
         Assert.Contains("FileVersion : " & FileVersionInfo.GetVersionInfo(exe).FileVersion, out("ver.txt"))
         Assert.Contains("hello", out("shell.txt"))
         Assert.Equal("abc", out("t_info.csv").Trim())
-        Assert.Single(Uploaded(bucket))
     End Sub
 
     <Fact>

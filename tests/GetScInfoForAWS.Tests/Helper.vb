@@ -99,15 +99,27 @@ Friend Module Helper
         S3.PutObject(New PutObjectRequest With {.BucketName = bucket, .Key = key, .InputStream = ms})
     End Sub
 
-    ''' <summary>The archives uploaded under "ul", each with its content read as text.</summary>
-    Function Uploaded(bucket As String) As Dictionary(Of String, String)
+    ''' <summary>The archives uploaded under "ul", each as its members' names and texts.</summary>
+    Function Uploaded(bucket As String) As Dictionary(Of String, Dictionary(Of String, String))
         Return S3.ListObjectsV2(New ListObjectsV2Request With {.BucketName = bucket, .Prefix = "ul/"}).S3Objects.ToDictionary(
             Function(o) o.Key,
             Function(o)
-                Using r = S3.GetObject(bucket, o.Key), sr As New StreamReader(r.ResponseStream, Text.Encoding.GetEncoding("shift_jis"))
-                    Return sr.ReadToEnd()
+                Using r = S3.GetObject(bucket, o.Key), ms As New MemoryStream()
+                    r.ResponseStream.CopyTo(ms)
+                    Return Members(ms.ToArray())
                 End Using
             End Function)
+    End Function
+
+    ''' <summary>An LHA archive's members (level-0 headers, stored, as lha32 writes them) by name, as text.</summary>
+    Private Function Members(data As Byte()) As Dictionary(Of String, String)
+        Dim result As New Dictionary(Of String, String), sjis = Text.Encoding.GetEncoding("shift_jis"), i = 0
+        Do While data(i) <> 0
+            Dim size = BitConverter.ToInt32(data, i + 7)
+            result(sjis.GetString(data, i + 22, data(i + 21))) = sjis.GetString(data, i + 2 + data(i), size)
+            i += 2 + data(i) + size
+        Loop
+        Return result
     End Function
 
     Function Ctl(Of T As Control)(frm As Form, name As String) As T

@@ -76,7 +76,12 @@ Namespace Utility
         Public Function DeleteWorkFolder() As Boolean
             Dim result As Boolean = False
 
-            result = True
+            Try
+                System.IO.Directory.Delete(WorkFolder, True)
+                result = True
+            Catch ex As Exception
+                result = False
+            End Try
 
             Return result
         End Function
@@ -408,6 +413,7 @@ Namespace Utility
         Public Function getVersion(ByVal tname As String, ByVal outFilename As String) As Boolean
             Dim zreslt As Boolean
 
+            tname = Me.replacePath(tname)
             Dim Info As FileVersionInfo = FileVersionInfo.GetVersionInfo(tname)
             Call WriteText(outFilename, "ファイル名「 " + tname + " 」" + vbCrLf)
             Call WriteText(outFilename, "Description : " + Info.FileDescription + vbCrLf)
