@@ -438,9 +438,13 @@ Public Class Bond750
 
 					Dim linkUri As Uri = Nothing
 					' Only absolute http or https links reach Process.Start; anything else is
-					' logged and skipped.
+					' logged and skipped. On Unix the link goes to xdg-open.
 					If TryGetWebLink(selectedData.Link_url, linkUri) Then
-						Process.Start(linkUri.AbsoluteUri)
+						If Environment.OSVersion.Platform = PlatformID.Unix Then
+							Process.Start("xdg-open", linkUri.AbsoluteUri)
+						Else
+							Process.Start(linkUri.AbsoluteUri)
+						End If
 					Else
 						LogLineWarn("お知らせのリンクを開けませんでした。：" & selectedData.Link_url)
 					End If

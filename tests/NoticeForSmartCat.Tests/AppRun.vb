@@ -44,11 +44,9 @@ Public Class AppRun
         File.Copy(Path.Combine(shipped, "ProxySetting.Config.xml"), ProxyFile)
         File.WriteAllText(Path.Combine(Bin, "LogWriter.Config.xml"), "<LogWriterSettings><LogOutputFolder>" & Path.Combine(Root, "log") &
                           "</LogOutputFolder><LogOutputFormat>yyyyMMdd</LogOutputFormat><LogRetention>10</LogRetention><LogOutputLevel>0</LogOutputLevel></LogWriterSettings>")
-        ' The link itself as a program on PATH: Mono's shell execute of a URL runs it (its xdg-open fallback never
-        ' starts), so this stands in for the browser and records the link it was started as.
-        Dim browser As String = Path.Combine(Root, "fakebin", "https:", "www.example.com", "notice", "maintenance.html")
-        Directory.CreateDirectory(Path.GetDirectoryName(browser))
-        File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$0"" > """ & Path.Combine(Root, "opened.txt") & """" & vbLf)
+        ' xdg-open on PATH stands in for the browser and records the link it was given.
+        Dim browser As String = Path.Combine(Root, "fakebin", "xdg-open")
+        File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" > """ & Path.Combine(Root, "opened.txt") & """" & vbLf)
         Process.Start("chmod", "+x """ & browser & """").WaitForExit()
         Directory.CreateDirectory(DataDir)
         ' the settings as shipped (a run writes into the built exe.config), data under Root

@@ -25,7 +25,7 @@ Public Class NoticeTests
     Public Sub OpenNotice_LinkStartsBrowserElseShowsDetail()
         Using app As New AppRun
             Assert.Equal(0, app.Start(NameOf(Scripts.OpenNotices)))
-            Assert.EndsWith("/" & Link, File.ReadAllText(Path.Combine(app.Root, "opened.txt")).Trim())
+            Assert.Equal(Link, File.ReadAllText(Path.Combine(app.Root, "opened.txt")).Trim())
             Dim saved As String = File.ReadAllText(app.NoticeFile("important_read.json"))
             Assert.Contains("システムメンテナンスのお知らせ", saved)
             Assert.Contains("配送料金改定のお知らせ", saved)
