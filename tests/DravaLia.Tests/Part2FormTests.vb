@@ -255,7 +255,74 @@ Public Class Part2FormTests
         Public Function Press(k As Keys) As Boolean
             Return ProcessDialogKey(k)
         End Function
+        Public Function PressGridKey(k As Keys) As Boolean
+            Return ProcessDataGridViewKey(New KeyEventArgs(k))
+        End Function
+        Public Sub ClickRowHeader(row As Integer)
+            Dim r = GetRowDisplayRectangle(row, False)
+            Dim e As New MouseEventArgs(MouseButtons.Left, 1, RowHeadersWidth \ 2, r.Y + r.Height \ 2, 0)
+            OnMouseDown(e)
+            OnMouseUp(e)
+            OnMouseClick(e)
+        End Sub
     End Class
+
+    Private Shared Function NewKeyGrid() As KeyGrid
+        Dim grid As New KeyGrid With {.Name = "grid", .Size = New Size(400, 200), .CellMove = DataGridViewExBase.CellMoveModeType.EnterRight}
+        grid.Columns.Add(New DataGridViewTextBoxColumnExBase With {.Name = "colCode", .HeaderText = "コード"})
+        grid.Columns.Add(New DataGridViewTextBoxColumnExBase With {.Name = "colName", .HeaderText = "名称"})
+        Return grid
+    End Function
+
+    Private Shared Function RowsText(grid As DataGridView) As String
+        Return String.Join(" / ", grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) $"{r.Cells(0).Value};{r.Cells(1).Value}"))
+    End Function
+
+    <Fact>
+    Public Sub GridRowsTypedIntoTheNewRowKeepTheirText()
+        Dim grid = NewKeyGrid()
+        Dim f = ShowForm(grid)
+        Try
+            grid.Focus()
+            grid.CurrentCell = grid(0, grid.NewRowIndex)
+            ' each text is typed into the current cell; Tab must then lead to (column, row)
+            For Each t In {("12", 1, 0), ("Apple", 0, 1), ("7", 1, 1), ("Cherry", 0, 2)}
+                If Not grid.IsCurrentCellInEditMode Then grid.BeginEdit(True)
+                grid.EditingControl.Text = t.Item1
+                Assert.True(grid.Press(Keys.Tab))
+                Assert.Equal(New Point(t.Item2, t.Item3), grid.CurrentCellAddress)
+            Next
+            Assert.Equal("12;Apple / 7;Cherry", RowsText(grid))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub GridDeleteKeyAsksBeforeRemovingTheSelectedRows()
+        Dim grid = NewKeyGrid()
+        grid.Rows.Add("1", "A")
+        grid.Rows.Add("2", "B")
+        Dim f = ShowForm(grid)
+        Try
+            Dim asked As New List(Of Object)
+            AddHandler grid.UserPreDeletingRow, Sub(s, e) asked.Add(e.Row.Cells(1).Value)
+            grid.Focus()
+            grid.ClickRowHeader(1)
+            Using closer As New ModalCloser("No")
+                Assert.True(grid.PressGridKey(Keys.Delete))
+                Assert.Equal("指定された行を削除してもよろしいですか？", Assert.Single(closer.Texts))
+            End Using
+            Assert.Equal("B", Assert.Single(asked))
+            Assert.Equal("1;A / 2;B", RowsText(grid))
+            Using New ModalCloser("Yes")
+                Assert.True(grid.PressGridKey(Keys.Delete))
+            End Using
+            Assert.Equal("1;A", RowsText(grid))
+        Finally
+            f.Close()
+        End Try
+    End Sub
 
     <Fact>
     Public Sub GridChecksRowsDuplicatesMovesDeletesAndExports()

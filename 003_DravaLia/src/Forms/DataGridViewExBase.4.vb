@@ -861,6 +861,20 @@ Namespace Forms
         End If
       End If
 
+      ' Delete removes the selected rows bottom first, each through OnUserDeletingRow and
+      ' OnUserDeletedRow as on Windows; Mono's own Delete raises neither.
+      If e.KeyCode = Keys.Delete AndAlso Me.AllowUserToDeleteRows AndAlso Not Me.IsCurrentCellInEditMode AndAlso Me.SelectedRows.Count > 0 Then
+        For Each row As DataGridViewRow In Me.SelectedRows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).OrderByDescending(Function(r) r.Index).ToList()
+          Dim args As New DataGridViewRowCancelEventArgs(row)
+          OnUserDeletingRow(args)
+          If Not args.Cancel Then
+            Me.Rows.Remove(row)
+            OnUserDeletedRow(New DataGridViewRowEventArgs(row))
+          End If
+        Next
+        Return True
+      End If
+
       Return MyBase.ProcessDataGridViewKey(e)
 
     End Function

@@ -220,7 +220,8 @@ Partial Public Class DataGridViewExBase
         If _cellEnterForceNoEdit = False Then
             Dim Form As Form = Me.FindForm()
             ' Editing starts automatically only while the grid itself is the form's active
-            ' control, matched by Name. Deleting rows suppresses it through _cellEnterForceNoEdit.
+            ' control, matched by Name. Deleting rows and the edit check's EndEdit suppress it
+            ' through _cellEnterForceNoEdit.
             If Form.ActiveControl IsNot Nothing AndAlso Form.ActiveControl.Name = Me.Name Then
                 If IsCellEdit(e.ColumnIndex, e.RowIndex) Then
                     If TypeOf Me.Columns(e.ColumnIndex) Is DataGridViewTextBoxColumn Then

@@ -141,12 +141,21 @@ Namespace Forms
         ''' </summary>
         Private Function DoCheckUserEdit(cellValue As Object) As Boolean
 
-            ' _isDoCheckAction is True only while this EndEdit runs. Finally clears it on every
-            ' path, including the early return.
+            ' _isDoCheckAction and _cellEnterForceNoEdit are True only while this EndEdit runs.
+            ' Finally clears them on every path, including the early return.
+            Dim editCell As Point = Me.CurrentCellAddress
             Try
                 '編集終了
                 _isDoCheckAction = True
+                _cellEnterForceNoEdit = True
                 Me.EndEdit()
+                ' Under Mono, EndEdit on a typed new row moves the current cell down to the next
+                ' new row; it is put back so the checks and the next-cell move start from the
+                ' edited cell.
+                If Me.CurrentCellAddress <> editCell Then
+                    Me.CurrentCell = Me(editCell.X, editCell.Y)
+                    Me.EndEdit()
+                End If
 
             Catch ex As InvalidOperationException
                 ' If EndEdit throws InvalidOperationException, the result is True, and the cell
@@ -154,6 +163,7 @@ Namespace Forms
                 Return True
             Finally
                 _isDoCheckAction = False
+                _cellEnterForceNoEdit = False
             End Try
 
             ' The cell check here runs only when IsDoCheckCellEndEdit is False and the mode is
