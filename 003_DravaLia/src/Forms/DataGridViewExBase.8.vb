@@ -141,9 +141,10 @@ Namespace Forms
         ''' </summary>
         Private Function DoCheckUserEdit(cellValue As Object) As Boolean
 
-            ' _isDoCheckAction and _cellEnterForceNoEdit are True only while this EndEdit runs.
-            ' Finally clears them on every path, including the early return.
+            ' _isDoCheckAction and _cellEnterForceNoEdit are True while this EndEdit runs. Finally
+            ' clears the one and restores the other on every path, including the early return.
             Dim editCell As Point = Me.CurrentCellAddress
+            Dim forceNoEdit As Boolean = _cellEnterForceNoEdit
             Try
                 '編集終了
                 _isDoCheckAction = True
@@ -163,7 +164,7 @@ Namespace Forms
                 Return True
             Finally
                 _isDoCheckAction = False
-                _cellEnterForceNoEdit = False
+                _cellEnterForceNoEdit = forceNoEdit
             End Try
 
             ' The cell check here runs only when IsDoCheckCellEndEdit is False and the mode is
