@@ -214,6 +214,7 @@ Namespace MyApplication
                         ' seconds each, so a failing call can take about 20 seconds plus retry
                         ' delays.
                         awsS3Config = New AmazonS3Config() With {
+                            .RegionEndpoint = RegionEndpoint.APNortheast1,
                             .ProxyHost = String.Empty,
                             .ProxyPort = -1,
                             .Timeout = TimeSpan.FromSeconds(5),
@@ -265,7 +266,7 @@ Namespace MyApplication
                             awsS3Config.ProxyCredentials = wproxy.Credentials
                         Else
                             defaultProxy = WebRequest.DefaultWebProxy
-                            defaultProxy.Credentials = CredentialCache.DefaultNetworkCredentials
+                            If defaultProxy IsNot Nothing Then defaultProxy.Credentials = CredentialCache.DefaultNetworkCredentials
                             If TypeOf defaultProxy Is WebProxy AndAlso DirectCast(defaultProxy, WebProxy).Address IsNot Nothing Then
                                 Dim wproxy As WebProxy = DirectCast(defaultProxy, WebProxy)
                                 awsS3Config.ProxyHost = wproxy.Address.Host
@@ -291,7 +292,7 @@ Namespace MyApplication
                             awsS3Config.ProxyCredentials = wproxy.Credentials
                         Else
                             defaultProxy = WebRequest.DefaultWebProxy
-                            defaultProxy.Credentials = New NetworkCredential(ProProxyUserName, ProProxyPassword)
+                            If defaultProxy IsNot Nothing Then defaultProxy.Credentials = New NetworkCredential(ProProxyUserName, ProProxyPassword)
                             If TypeOf defaultProxy Is WebProxy AndAlso DirectCast(defaultProxy, WebProxy).Address IsNot Nothing Then
                                 Dim wproxy As WebProxy = DirectCast(defaultProxy, WebProxy)
                                 awsS3Config.ProxyHost = wproxy.Address.Host
