@@ -492,7 +492,7 @@ Partial Class ScAws
     'txtProxyHost
     '
     Me.txtProxyHost.ControlFromToTarget = Nothing
-    Me.txtProxyHost.ControlSetting.ViewItemName = "Port"
+    Me.txtProxyHost.ControlSetting.ViewItemName = "Host"
     Me.txtProxyHost.Font = New System.Drawing.Font("MS UI Gothic", 12!)
     Me.txtProxyHost.IsMustInput = true
     ControlFromTo3.LinkControl = Me.lblProxyHost
@@ -820,7 +820,7 @@ Partial Class ScAws
     ControlFromTo11.LinkControl = Me.lblProxyPort
     Me.txtProxyPort.LinkControl.Add(ControlFromTo11)
     Me.txtProxyPort.Location = New System.Drawing.Point(638, 100)
-    Me.txtProxyPort.MaxLength = 4
+    Me.txtProxyPort.MaxLength = 5
     Me.txtProxyPort.Name = "txtProxyPort"
     Me.txtProxyPort.Size = New System.Drawing.Size(49, 23)
     Me.txtProxyPort.TabIndex = 5
