@@ -38,6 +38,7 @@ Public Class ScAws
 
             '入力エラーチェック
             If Not Me.MyErrorCheck(Me.pnlAWS) Then
+                Me._returnValue = "1"
                 Me.MyErrorShow()
                 Exit Sub
             End If
@@ -48,6 +49,7 @@ Public Class ScAws
             Dim log As Hashtable = LogWriterUtility.LogAdd("xxエラー", exNull.Message)
             LogWriterUtility.LogInfo("実行に失敗しました。", log)
 
+            Me._returnValue = "1"
             Exit Sub
         Catch ex As Exception
             Throw
@@ -69,6 +71,7 @@ Public Class ScAws
             ' Initializer properties are assigned in the listed order, so BlnS3ClientChk is read
             ' only after the credentials and flags are set.
             If Not _Connect.BlnS3ClientChk Then
+                Me._returnValue = "1"
                 Dim log As Hashtable = LogWriterUtility.LogAdd("AWS接続エラー", _Connect.ErrMsg)
                 LogWriterUtility.LogInfo("AWS接続に失敗しました。", log)
                 MessageBoxExBase.ShowError("AWS接続に失敗しました。")
@@ -76,6 +79,7 @@ Public Class ScAws
             End If
 
             If Not _Connect.AwsGetSettingChk() Then
+                Me._returnValue = "1"
                 Dim log As Hashtable = LogWriterUtility.LogAdd("アップロードエラー", _Connect.ErrMsg)
                 LogWriterUtility.LogInfo("AWSアップロードに失敗しました。", log)
                 MessageBoxExBase.ShowError("AWSアップロードに失敗しました。")
@@ -86,8 +90,8 @@ Public Class ScAws
                 Dim _AwsUpLoadUtility As New AwsUpLoadUtility(_Connect)
 
                 If Not _AwsUpLoadUtility.AwsFilePutObject(Me.txtUpLoadFile.Text) Then
-                    ' Only upload, download and delete failures set "1". The connection check, the
-                    ' setting check and the catch blocks leave ReturnValue unchanged.
+                    ' Every failure path, including the connection check, the setting check and
+                    ' the catch blocks, sets "1" before exiting.
                     Me._returnValue = "1"
 
                     Dim log As Hashtable = LogWriterUtility.LogAdd("アップロードエラー", _Connect.ErrMsg)
@@ -163,6 +167,7 @@ Public Class ScAws
             ' This catch must stay before the general Exception catch, or the S3 error code would
             ' not be logged.
             LogWriterUtility.LogError(LogMessageUtility.GetBaseExceptionInfo(ex, ""))
+            Me._returnValue = "1"
             Dim log As Hashtable = LogWriterUtility.LogAdd("s3exエラー", ex.Message)
             log.Add("s3exエラーコード：", ex.ErrorCode)
             LogWriterUtility.LogInfo("AWS接続に失敗しました。", log)
@@ -171,6 +176,7 @@ Public Class ScAws
             Exit Sub
         Catch ex As System.InvalidOperationException
             LogWriterUtility.LogError(LogMessageUtility.GetBaseExceptionInfo(ex, ""))
+            Me._returnValue = "1"
             Dim log As Hashtable = LogWriterUtility.LogAdd("xxエラー", ex.Message)
             LogWriterUtility.LogInfo("AWS接続に失敗しました。", log)
 
@@ -178,6 +184,7 @@ Public Class ScAws
             Exit Sub
         Catch ex As Exception
             LogWriterUtility.LogError(LogMessageUtility.GetBaseExceptionInfo(ex, ""))
+            Me._returnValue = "1"
             Dim log As Hashtable = LogWriterUtility.LogAdd("exエラー", ex.Message)
             LogWriterUtility.LogInfo("AWS接続に失敗しました。", log)
 
@@ -186,7 +193,7 @@ Public Class ScAws
         End Try
 
         Dim Log1 As Hashtable = LogWriterUtility.LogAdd("AWS送受信処理", "")
-        LogWriterUtility.LogInfo("AWS送受信処理が終了しました。")
+        LogWriterUtility.LogInfo("AWS送受信処理が終了しました。", Log1)
 
         ' Reached only when no branch exited early; a file list always counts as success.
         Me._returnValue = "0"
