@@ -61,9 +61,8 @@ Namespace Utility
 
                 Call _sharedInfo_Connection.SetAwsS3Client()
 
-                ' String.Format treats the folder as a format string, so a path containing { or }
-                ' throws FormatException, which is rethrown.
-                SaveFoloer = String.Format(DownLoadFolder)
+                ' The folder path is used as given.
+                SaveFoloer = DownLoadFolder
                 If Not Directory.Exists(SaveFoloer) Then
                     MkDir(SaveFoloer)
                 End If
@@ -75,8 +74,8 @@ Namespace Utility
                 Dim strAwsFls As String = DownLoadFileName
                 ' The key is ProKey and the file name joined by "/", e.g. ProKey "data" and
                 ' "a.csv" give "data/a.csv". With an empty ProKey the bare name is the key.
-                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) AndAlso Not _sharedInfo_Connection.ProKey.EndsWith("/") Then
-                    strAwsFls = _sharedInfo_Connection.ProKey & "/" & strAwsFls
+                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
+                    strAwsFls = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/") & strAwsFls
                 End If
 
                 ' A Nothing or empty list is taken as the object being absent, so a missing file
@@ -146,14 +145,14 @@ Namespace Utility
                 Dim DstFileTransferUtility As New TransferUtility(_sharedInfo_Connection.AwsS3Client)
 
 
-                SaveFoloer = String.Format(DownLoadFolder)
+                SaveFoloer = DownLoadFolder
                 If Not Directory.Exists(SaveFoloer) Then
                     MkDir(SaveFoloer)
                 End If
 
                 ' strAwsFls stays "" when ProKey is empty, so each key is then the bare file name.
-                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) AndAlso Not _sharedInfo_Connection.ProKey.EndsWith("/") Then
-                    strAwsFls = _sharedInfo_Connection.ProKey & "/"
+                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
+                    strAwsFls = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/")
                 End If
 
                 ' Files are checked and downloaded one at a time in list order. The first absent
@@ -223,8 +222,8 @@ Namespace Utility
 
                 'AWS上に該当ファイルがあるかをチェックする
                 Dim strAwsFileName As String = DownLoadFileName
-                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) AndAlso Not _sharedInfo_Connection.ProKey.EndsWith("/") Then
-                    strAwsFileName = _sharedInfo_Connection.ProKey & "/" & DownLoadFileName
+                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
+                    strAwsFileName = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/") & DownLoadFileName
                 End If
                 ' The check runs before GetObject, so an absent key never reaches the GetObject
                 ' call.
@@ -246,9 +245,10 @@ Namespace Utility
                 ' The object is fetched before the save folder is created, so a fetch failure
                 ' leaves no new folder behind.
                 response = _sharedInfo_Connection.AwsS3Client.GetObject(request)
+                Using response
 
                 '保存フォルダを設定する
-                SaveFoloer = String.Format(DownLoadFolder)
+                SaveFoloer = DownLoadFolder
                 If Not Directory.Exists(SaveFoloer) Then
                     MkDir(SaveFoloer)
                 End If
@@ -258,6 +258,7 @@ Namespace Utility
 
                 'ファイル出力する
                 response.WriteResponseStreamToFile(Path.Combine(SaveFoloer, strSaveFileName))
+                End Using
 
             Catch amazonS3Exception As AmazonS3Exception
 
@@ -307,7 +308,7 @@ Namespace Utility
 
                 Call _sharedInfo_Connection.SetAwsS3Client()
 
-                SaveFoloer = String.Format(DownLoadFolder)
+                SaveFoloer = DownLoadFolder
                 If Not Directory.Exists(SaveFoloer) Then
                     MkDir(SaveFoloer)
                 End If
@@ -374,7 +375,7 @@ Namespace Utility
 
                 Call _sharedInfo_Connection.SetAwsS3Client()
 
-                SaveFoloer = String.Format(DownLoadFolder)
+                SaveFoloer = DownLoadFolder
                 If Not Directory.Exists(SaveFoloer) Then
                     MkDir(SaveFoloer)
                 End If
@@ -406,7 +407,11 @@ Namespace Utility
                             ' Removes the ProKey folder from the key to form the local relative
                             ' path, e.g. "data/sub/a.csv" with ProKey "data" gives "sub/a.csv"
                             ' under SaveFoloer.
-                            Dim targetFS As String = s3O.Key.Replace(_sharedInfo_Connection.ProKey & "/", "")
+                            Dim targetFS As String = s3O.Key
+                            If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
+                                Dim prefix As String = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/")
+                                If targetFS.StartsWith(prefix, StringComparison.Ordinal) Then targetFS = targetFS.Substring(prefix.Length)
+                            End If
 
                             Dim localPath As String = Path.Combine(SaveFoloer, targetFS)
 
