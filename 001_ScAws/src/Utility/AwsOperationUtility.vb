@@ -51,8 +51,8 @@ Namespace Utility
                 Dim strAwsFileName As String = strFilName
                 ' Same key rule as upload and download: ProKey "data" and "a.csv" give
                 ' "data/a.csv", and an empty ProKey leaves the bare name.
-                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) AndAlso Not _sharedInfo_Connection.ProKey.EndsWith("/") Then
-                    strAwsFileName = _sharedInfo_Connection.ProKey & "/" & strFilName
+                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
+                    strAwsFileName = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/") & strFilName
                 End If
                 Dim DeleteObjectRequest As New DeleteObjectRequest
 
