@@ -64,8 +64,8 @@ Namespace Utility
                 Dim strFileName As String = System.IO.Path.GetFileName(UpLoadFile)
 
                 Dim strAwsFileName As String = strFileName
-                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) AndAlso Not _sharedInfo_Connection.ProKey.EndsWith("/") Then
-                    strAwsFileName = _sharedInfo_Connection.ProKey & "/" & strFileName
+                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
+                    strAwsFileName = If(_sharedInfo_Connection.ProKey.EndsWith("/"), _sharedInfo_Connection.ProKey, _sharedInfo_Connection.ProKey & "/") & strFileName
                 End If
 
                 Dim PutObjectRequest As New PutObjectRequest()
@@ -147,8 +147,8 @@ Namespace Utility
                 Dim strFileName As String = System.IO.Path.GetFileName(UpLoadFile)
 
                 Dim strAwsFileName As String = strFileName
-                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) AndAlso Not _sharedInfo_Connection.ProKey.EndsWith("/") Then
-                    strAwsFileName = _sharedInfo_Connection.ProKey & "/" & strFileName
+                If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
+                    strAwsFileName = If(_sharedInfo_Connection.ProKey.EndsWith("/"), _sharedInfo_Connection.ProKey, _sharedInfo_Connection.ProKey & "/") & strFileName
                 End If
 
                 ''アップロードする
