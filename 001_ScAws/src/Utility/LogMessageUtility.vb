@@ -80,7 +80,7 @@ Public Class LogMessageUtility
         ' トレース情報を出力します。
         sb_ex_info.AppendLine("[ トレース情報 ]")
         ' Each trace line is trimmed to drop its leading indentation.
-        Dim str_traces As String() = Regex.Split(ex.StackTrace.ToString(), vbCrLf)
+        Dim str_traces As String() = Regex.Split(If(ex.StackTrace, String.Empty), vbCrLf)
         For i As Integer = 0 To str_traces.Length - 1
             sb_ex_info.AppendLine(str_traces(i).Trim)
         Next
@@ -99,7 +99,7 @@ Public Class LogMessageUtility
             sb_ex_info.AppendLine()
 
             ' 再帰呼び出しで内部例外のログを取得し、今までの情報の後ろに追加します。
-            sb_ex_info.Append(GetBaseExceptionInfo(ex.InnerException, sb_ex_info.ToString))
+            sb_ex_info.Append(GetBaseExceptionInfo(ex.InnerException))
         End If
 
         Return sb_ex_info.ToString
