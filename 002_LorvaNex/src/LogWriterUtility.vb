@@ -271,6 +271,7 @@ Public Class LogWriterUtility
 
         Dim retry As Integer = 0
 
+        Do
         Try
             ' Files are Shift_JIS, so readers must decode them with that encoding.
             Using sw As New StreamWriter(fullName, append, System.Text.Encoding.GetEncoding("shift_jis"))
@@ -286,6 +287,7 @@ Public Class LogWriterUtility
                 sw.WriteLine("[メッセージ]")
                 sw.WriteLine(message)
             End Using
+            Exit Do
         Catch e As IOException
             If retry > 30 Then
                 Throw
@@ -295,6 +297,7 @@ Public Class LogWriterUtility
         Catch ex As Exception
             Throw
         End Try
+        Loop
 
     End Sub
 
@@ -320,11 +323,13 @@ Public Class LogWriterUtility
 
         Dim retry As Integer = 0
 
+        Do
         Try
             Using sw As New StreamWriter(fullName, append, System.Text.Encoding.GetEncoding("shift_jis"))
                 Dim str As String = current.ToString("yyyy/MM/dd HH:mm:ss.fff")
                 sw.WriteLine("[" & str & "] " & message)
             End Using
+            Exit Do
         Catch e As IOException
             If retry > 30 Then
                 Throw
@@ -334,6 +339,7 @@ Public Class LogWriterUtility
         Catch ex As Exception
             Throw
         End Try
+        Loop
     End Sub
 
     ''' <summary>
