@@ -705,7 +705,7 @@ Namespace DataAccess
 
                         output.Invoke("▼ ----------------------- START ----------------------- ▼")
                         output.Invoke("")
-                        output.Invoke("ＳＱＬ実行開始日時：" + Format(Now, "yyyy/MM/dd hh:mm:ss"))
+                        output.Invoke("ＳＱＬ実行開始日時：" + Format(Now.Subtract(_sqlSw.Elapsed), "yyyy/MM/dd HH:mm:ss"))
                         output.Invoke("")
 
                         ' Hands the statement, the mode and both bind collections to SharedSql
