@@ -196,7 +196,7 @@ Namespace DataAccess
         ''' </summary>
         ''' <param name="i"> 順序 </param>
         ''' <returns> データが取得できなかった場合は引数 nullValue の値を返します。 </returns>
-        Public ReadOnly Property ItemLng(ByVal i As Integer, ByVal nullValue As Integer) As Long
+        Public ReadOnly Property ItemLng(ByVal i As Integer, ByVal nullValue As Long) As Long
             Get
                 If Not IsDBNull(OnItem(i)) Then
                     ' Fractional text, or text beyond the Long range, throws from Long.Parse. Only
@@ -213,7 +213,7 @@ Namespace DataAccess
         ''' </summary>
         ''' <param name="i"> 順序 </param>
         ''' <returns> データが取得できなかった場合は引数 nullValue の値を返します。 </returns>
-        Public ReadOnly Property ItemDbl(ByVal i As Integer, ByVal nullValue As Integer) As Double
+        Public ReadOnly Property ItemDbl(ByVal i As Integer, ByVal nullValue As Double) As Double
             Get
                 If Not IsDBNull(OnItem(i)) Then
                     ' Non-numeric text throws the parse exception directly; index-based getters do
@@ -230,7 +230,7 @@ Namespace DataAccess
         ''' </summary>
         ''' <param name="i"> 順序 </param>
         ''' <returns> データが取得できなかった場合は引数 nullValue の値を返します。 </returns>
-        Public ReadOnly Property ItemDec(ByVal i As Integer, ByVal nullValue As Integer) As Decimal
+        Public ReadOnly Property ItemDec(ByVal i As Integer, ByVal nullValue As Decimal) As Decimal
             Get
                 If Not IsDBNull(OnItem(i)) Then
                     Return Decimal.Parse(OnItem(i).ToString())
@@ -410,7 +410,7 @@ Namespace DataAccess
         ''' </summary>
         ''' <param name="name"> カラム名 </param>
         ''' <returns> データが取得できなかった場合は引数 nullValue の値を返します。 </returns>
-        Public ReadOnly Property ItemLng(ByVal name As String, ByVal nullValue As Integer) As Long
+        Public ReadOnly Property ItemLng(ByVal name As String, ByVal nullValue As Long) As Long
             Get
                 If Not IsDBNull(OnItem(name)) Then
                     Return Long.Parse(OnItem(name).ToString())
@@ -440,7 +440,7 @@ Namespace DataAccess
         ''' </summary>
         ''' <param name="name"> カラム名 </param>
         ''' <returns> データが取得できなかった場合は引数 nullValue の値を返します。 </returns>
-        Public ReadOnly Property ItemDbl(ByVal name As String, ByVal nullValue As Integer) As Double
+        Public ReadOnly Property ItemDbl(ByVal name As String, ByVal nullValue As Double) As Double
             Get
                 If Not IsDBNull(OnItem(name)) Then
                     Return Double.Parse(OnItem(name).ToString())
