@@ -217,7 +217,7 @@ Namespace Forms
             End Get
             Set(value As Boolean)
                 MyBase.Visible = value
-                OnEnabledAnyChanged(New EventArgs)
+                OnVisibleAnyChanged(New EventArgs)
             End Set
         End Property
 
@@ -1100,7 +1100,7 @@ Namespace Forms
             _isCancelValidateCheck = False
             ' When this returns True, base OnKeyPress is skipped. No type check, Enter handling or
             ' KeyPress event follows.
-            If (SharedControl.MaxLengthSJisKeyPress(MyBase.Text, Me.MaxLength, Me.SelectedText, e, _isMaxLengthSJis) = True) Then
+            If (Me.MaxLength > 0) AndAlso (SharedControl.MaxLengthSJisKeyPress(MyBase.Text, Me.MaxLength, Me.SelectedText, e, _isMaxLengthSJis) = True) Then
                 Exit Sub
             End If
             ' Case conversion runs before the character-type check so the check sees the converted
@@ -1290,7 +1290,7 @@ MySkip:
             End If
             ' When the byte count exceeds MaxLength, the text is cut to MaxLength bytes. The caret
             ' stays where it was if that is within MaxLength, otherwise it moves to MaxLength.
-            If (SharedString.GetByteCountUni(MyBase.Text) > MaxLength) Then
+            If ((MaxLength > 0) AndAlso (SharedString.GetByteCountUni(MyBase.Text) > MaxLength)) Then
                 Dim currentSelectBegin As Integer = SelectionStart
                 MyBase.Text = SharedString.ByteSubStringUni(MyBase.Text, MaxLength)
                 If (0 <= currentSelectBegin And currentSelectBegin <= MaxLength) Then
@@ -1523,7 +1523,7 @@ MySkip:
             If ((MyBase.SelectedIndex = -1) OrElse ((MustInputType = MustInputTypeList.TopIndexError) AndAlso (MyBase.SelectedIndex <= 0))) Then
                 Return ""
             Else
-                Return DirectCast(SharedReflection.GetProperty(SelectedItem, proName), String)
+                Return Convert.ToString(SharedReflection.GetProperty(SelectedItem, proName))
             End If
         End Function
 
@@ -1573,7 +1573,7 @@ MySkip:
                 ' Setting MyBase.Text raises OnTextChanged again. That pass finds nothing left to
                 ' convert, so the recursion stops after one level.
                 MyBase.Text = castText
-                If (0 <= currentSelectBegin And currentSelectBegin <= MaxLength) Then
+                If (0 <= currentSelectBegin And (MaxLength = 0 OrElse currentSelectBegin <= MaxLength)) Then
                     MyBase.SelectionStart = currentSelectBegin
                 Else
                     MyBase.SelectionStart = MaxLength
@@ -1664,7 +1664,7 @@ MySkip:
         Private Sub ChangeItemLinkAction(setting As ComboChangeItemLinkSetting)
             Select Case setting.LinkAction
                 Case ComboChangeItemLinkSetting.LinkActionList.DisplayMemberToText
-                    CilActionWriteText(setting, Me.SelectedText)
+                    CilActionWriteText(setting, Me.GetItemText(Me.SelectedItem))
                 Case ComboChangeItemLinkSetting.LinkActionList.ValueMemberToText
                     CilActionWriteText(setting, SelectedValue)
                 Case ComboChangeItemLinkSetting.LinkActionList.MColumn1DisplayMemberToText
@@ -1685,8 +1685,8 @@ MySkip:
             ' the linked control.
             If ((MyBase.SelectedIndex = -1) OrElse ((MustInputType = MustInputTypeList.TopIndexError) AndAlso (MyBase.SelectedIndex <= 0))) Then
                 setting.LinkControl.Text = setting.NullValue
-            ElseIf ((setting.LinkControl.Text Is Nothing) OrElse (setting.LinkControl.Text <> DirectCast(writeText, String))) Then
-                setting.LinkControl.Text = DirectCast(writeText, String)
+            ElseIf ((setting.LinkControl.Text Is Nothing) OrElse (setting.LinkControl.Text <> Convert.ToString(writeText))) Then
+                setting.LinkControl.Text = Convert.ToString(writeText)
             End If
         End Sub
 
