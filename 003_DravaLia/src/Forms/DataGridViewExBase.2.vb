@@ -784,12 +784,11 @@ Namespace Forms
         Public Overridable ReadOnly Property ItemStr(ByVal columnIndex As Integer,
                                                      ByVal rowIndex As Integer) As String
             Get
-                If Me.Item(columnIndex, rowIndex).Value Is Nothing Then
+                If Me.Item(columnIndex, rowIndex).Value Is Nothing OrElse IsDBNull(Me.Item(columnIndex, rowIndex).Value) Then
                     Return ""
                 Else
                     ' Non-string values are converted by Visual Basic rules, so an Integer 5 comes
-                    ' back as "5". Only Nothing becomes "", so DBNull from a bound source still
-                    ' goes through the conversion.
+                    ' back as "5". Nothing and DBNull from a bound source both become "".
                     Return CType(Me.Item(columnIndex, rowIndex).Value, String)
                 End If
             End Get
@@ -801,7 +800,7 @@ Namespace Forms
         Public Overridable ReadOnly Property ItemStr(ByVal columnName As String,
                                                      ByVal rowIndex As Integer) As String
             Get
-                If Me.Item(columnName, rowIndex).Value Is Nothing Then
+                If Me.Item(columnName, rowIndex).Value Is Nothing OrElse IsDBNull(Me.Item(columnName, rowIndex).Value) Then
                     Return ""
                 Else
                     ' columnName must match a column of this grid; an unknown name fails in the
@@ -818,14 +817,12 @@ Namespace Forms
                                                      ByVal rowIndex As Integer,
                                                      ByVal defValue As Integer) As Integer
             Get
-                If Me.Item(columnIndex, rowIndex).Value Is Nothing Then
+                If Convert.ToString(Me.Item(columnIndex, rowIndex).Value) = "" Then
                     Return defValue
                 Else
-                    ' Only Nothing falls back to defValue. A blank "" or DBNull is not Nothing, so
-                    ' it goes through the Visual Basic conversion instead of returning the
-                    ' default. A numeric string is parsed and then rounded to even, so "2.5" gives
-                    ' 2 and "3.5" gives 4. A string that is not numeric, including "", fails the
-                    ' conversion.
+                    ' Nothing, DBNull and a blank "" fall back to defValue. A numeric string is
+                    ' parsed and then rounded to even, so "2.5" gives 2 and "3.5" gives 4. A
+                    ' string that is not numeric fails the conversion.
                     Return CType(Me.Item(columnIndex, rowIndex).Value, Integer)
                 End If
             End Get
@@ -838,7 +835,7 @@ Namespace Forms
                                                      ByVal rowIndex As Integer,
                                                      ByVal defValue As Integer) As Integer
             Get
-                If Me.Item(columnName, rowIndex).Value Is Nothing Then
+                If Convert.ToString(Me.Item(columnName, rowIndex).Value) = "" Then
                     Return defValue
                 Else
                     Return CType(Me.Item(columnName, rowIndex).Value, Integer)
@@ -853,11 +850,11 @@ Namespace Forms
                                                      ByVal rowIndex As Integer,
                                                      ByVal defValue As Long) As Long
             Get
-                If Me.Item(columnIndex, rowIndex).Value Is Nothing Then
+                If Convert.ToString(Me.Item(columnIndex, rowIndex).Value) = "" Then
                     Return defValue
                 Else
-                    ' The same rules apply as for ItemInt: only Nothing returns defValue, and any
-                    ' other value, including "" or DBNull, is converted by the Visual Basic rules.
+                    ' The same rules apply as for ItemInt: Nothing, "" and DBNull return defValue,
+                    ' and any other value is converted by the Visual Basic rules.
                     Return CType(Me.Item(columnIndex, rowIndex).Value, Long)
                 End If
             End Get
@@ -870,7 +867,7 @@ Namespace Forms
                                                      ByVal rowIndex As Integer,
                                                      ByVal defValue As Long) As Long
             Get
-                If Me.Item(columnName, rowIndex).Value Is Nothing Then
+                If Convert.ToString(Me.Item(columnName, rowIndex).Value) = "" Then
                     Return defValue
                 Else
                     Return CType(Me.Item(columnName, rowIndex).Value, Long)
@@ -885,10 +882,10 @@ Namespace Forms
                                                      ByVal rowIndex As Integer,
                                                      ByVal defValue As Double) As Double
             Get
-                If Me.Item(columnIndex, rowIndex).Value Is Nothing Then
+                If Convert.ToString(Me.Item(columnIndex, rowIndex).Value) = "" Then
                     Return defValue
                 Else
-                    ' A string such as "1.5" is parsed, while a blank or non-numeric value fails
+                    ' A string such as "1.5" is parsed, while a non-numeric value fails
                     ' the conversion instead of returning defValue.
                     Return CType(Me.Item(columnIndex, rowIndex).Value, Double)
                 End If
@@ -902,7 +899,7 @@ Namespace Forms
                                                      ByVal rowIndex As Integer,
                                                      ByVal defValue As Double) As Double
             Get
-                If Me.Item(columnName, rowIndex).Value Is Nothing Then
+                If Convert.ToString(Me.Item(columnName, rowIndex).Value) = "" Then
                     Return defValue
                 Else
                     Return CType(Me.Item(columnName, rowIndex).Value, Double)
@@ -918,11 +915,11 @@ Namespace Forms
                                                      ByVal rowIndex As Integer,
                                                      ByVal defValue As Decimal) As Decimal
             Get
-                If Me.Item(columnIndex, rowIndex).Value Is Nothing Then
+                If Convert.ToString(Me.Item(columnIndex, rowIndex).Value) = "" Then
                     Return defValue
                 Else
-                    ' Only Nothing returns defValue, so a blank or DBNull cell is passed to the
-                    ' Decimal conversion.
+                    ' Nothing, a blank or a DBNull cell returns defValue; other values are passed
+                    ' to the Decimal conversion.
                     Return CType(Me.Item(columnIndex, rowIndex).Value, Decimal)
                 End If
             End Get
@@ -935,7 +932,7 @@ Namespace Forms
                                                      ByVal rowIndex As Integer,
                                                      ByVal defValue As Decimal) As Decimal
             Get
-                If Me.Item(columnName, rowIndex).Value Is Nothing Then
+                If Convert.ToString(Me.Item(columnName, rowIndex).Value) = "" Then
                     Return defValue
                 Else
                     Return CType(Me.Item(columnName, rowIndex).Value, Decimal)
