@@ -86,9 +86,16 @@ Namespace Forms
         '/// <remarks></remarks>
         Public WriteOnly Overridable Property CellReadOnly(ByVal columnIndex As Integer, ByVal rowIndex As Integer) As Boolean
             Set(ByVal value As Boolean)
-                ' Goes through the column's Name, so the cell reached is whichever one Item finds
-                ' by that name.
-                CellReadOnly(Columns(columnIndex).Name, rowIndex) = value
+                ' Reaches the cell by its column index directly, not through the column's Name.
+                Dim targetCell As DataGridViewCell = Me.Item(columnIndex, rowIndex)
+
+                If targetCell.ReadOnly = value Then
+                    Exit Property
+                End If
+
+                targetCell.ReadOnly = value
+
+                SetCellBackColor(targetCell)
             End Set
         End Property
 
@@ -513,13 +520,13 @@ Namespace Forms
                     End If
                 End If
 
-                ' Saved before removal because CurrentRow changes once the row is gone, and
+                ' Saved before removal because Rows(index) changes once the row is gone, and
                 ' UserDeletedRow must receive the removed row.
-                Dim deleteRow As DataGridViewRow = CurrentRow
+                Dim deleteRow As DataGridViewRow = Rows(index)
                 Dim isCancel As Boolean = False
 
                 If isEvent Then
-                    Dim preArgs As New UserPreDeletingRowEventArgs(CurrentRow)
+                    Dim preArgs As New UserPreDeletingRowEventArgs(deleteRow)
                     preArgs.Cancel = isCancel
                     RaiseEvent UserPreDeletingRow(Me, preArgs)
                     isCancel = preArgs.Cancel
@@ -532,7 +539,7 @@ Namespace Forms
                 End If
 
                 If isEvent Then
-                    Dim deletingArgs As New DataGridViewRowCancelEventArgs(CurrentRow)
+                    Dim deletingArgs As New DataGridViewRowCancelEventArgs(deleteRow)
                     deletingArgs.Cancel = isCancel
                     ' Cancel starts with the combined result of UserPreDeletingRow and
                     ' RowDeleteMsg. UserDeletingRow handlers see that result and may change it
@@ -541,6 +548,8 @@ Namespace Forms
                     If deletingArgs.Cancel Then
                         Return False
                     End If
+                ElseIf isCancel Then
+                    Return False
                 End If
 
                 Rows.RemoveAt(index)
@@ -923,6 +932,7 @@ Namespace Forms
                         result = False
                     Else
                         CurrentCell = Me.Item(colIndex, rowIndex + 1)
+                        result = True
                     End If
                 Case CellMoveModeType.NoMove
                     result = False
@@ -973,6 +983,7 @@ Namespace Forms
                         result = False
                     Else
                         CurrentCell = Me.Item(colIndex, rowIndex - 1)
+                        result = True
                     End If
                 Case CellMoveModeType.NoMove
                     result = False
