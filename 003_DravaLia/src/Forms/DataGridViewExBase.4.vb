@@ -30,8 +30,8 @@ Namespace Forms
       Next
 
       ' VB does not interpret backslash escapes, so "\r\n" is passed as four literal characters.
-      ' The Replace turns each literal "\n" in the result into a CRLF line break.
-      row.ErrorText = rowErr.ToString("\r\n").Replace("\n", vbCrLf)
+      ' The Replace calls turn each literal "\r\n", then each remaining "\n", into a CRLF line break.
+      row.ErrorText = rowErr.ToString("\r\n").Replace("\r\n", vbCrLf).Replace("\n", vbCrLf)
 
     End Sub
 
@@ -58,7 +58,7 @@ Namespace Forms
         _gridErrorInfo.AddError(errMsg)
       Next
 
-      MyForm.MyErrProvider.SetError(Me, _gridErrorInfo.ToString("\r\n"), _errorProviderSetting)
+      MyForm.MyErrProvider.SetError(Me, _gridErrorInfo.ToString(vbCrLf), _errorProviderSetting)
 
     End Sub
 
