@@ -73,8 +73,6 @@ Partial Public Class DataGridViewExBase
             If _escCellEndEditCheck Then
                 Exit Sub
             End If
-
-            MyBase.OnCellEndEdit(e)
         Finally
             _escCellEndEditCheck = False
         End Try
