@@ -77,7 +77,7 @@ Partial Public Class DataGridViewExBase
                 End If
 
                 'KeyPressイベントでは値を変更する方法を行う
-                If ch <> newChar Then
+                If ch <> newChar AndAlso newChar.Length = 1 Then
                     ' Replacing KeyChar makes the editor insert the converted character in place
                     ' of the one typed.
                     e.KeyChar = Char.Parse(newChar)
@@ -96,7 +96,7 @@ Partial Public Class DataGridViewExBase
                 End If
 
                 'KeyPressイベントでは値を変更する方法を行う
-                If ch <> newChar Then
+                If ch <> newChar AndAlso newChar.Length = 1 Then
                     e.KeyChar = Char.Parse(newChar)
                 End If
 
@@ -110,7 +110,7 @@ Partial Public Class DataGridViewExBase
                 End If
 
                 'KeyPressイベントでは値を変更する方法を行う
-                If ch <> newChar Then
+                If ch <> newChar AndAlso newChar.Length = 1 Then
                     e.KeyChar = Char.Parse(newChar)
                 End If
 
@@ -191,7 +191,7 @@ Partial Public Class DataGridViewExBase
         End Select
         '邵ｺ蜴・ｽ・綾
         If src.Text <> newString Then
-            Dim pos As Integer = src.SelectionStart
+            Dim pos As Integer = src.SelectionStart + newString.Length - src.Text.Length
             src.Text = newString
             If 0 <= pos And pos <= col.MaxInputLength Then
                 src.SelectionStart = pos
@@ -400,7 +400,7 @@ Partial Public Class DataGridViewExBase
         End If
 
         '闔牙漉ﾂ阮吶・陷台ｺ･・ｺ・ｦ駮醍kügina温隴厄ｽｸ
-        If currentValue.Length < txtCol.MinInputLength Then
+        If If(txtCol.IsMaxLengthSJis, SharedString.GetByteCountUni(currentValue), currentValue.Length) < txtCol.MinInputLength Then
             Dim strMsg As String = ""
             Dim strSByteStr As String = ""
             If txtCol.IsMaxLengthSJis = True Then strSByteStr = " Byte"
