@@ -683,7 +683,7 @@ Namespace Forms
                             ' 幅からから収まらない場合は一文字削ってチェック
                             While printString.Length > 0
                                 Dim mw = g.MeasureString(printString, Font).Width
-                                If mw <= rect.Width - rect.X Then
+                                If mw <= rect.Width Then
                                     Exit While
                                 End If
                                 printString = printString.Remove(printString.Length - 1)
@@ -778,6 +778,7 @@ Namespace Forms
                                 e.Graphics.DrawPath(pen, shape)
                             End Using
                         End If
+                        shape.Dispose()
                     Case LabelFillModeList.WebGradation
                         ' The upper half gets half of fillRect's height, using floating-point
                         ' division. The lower half takes the remainder.
@@ -786,6 +787,7 @@ Namespace Forms
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorA, work.BackColorB)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectLForTop(topRect, False)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             ' The top border's ramp runs from the control origin down to the
@@ -802,10 +804,12 @@ Namespace Forms
                             bottomRect.Y = bottomRect.Y - 1
                             bottomRect.Height = bottomRect.Height + 1
                         End If
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectLForBottom(bottomRect, True)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorC, work.BackColorD)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectLForBottom(bottomRect, False)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             ' The half's X and Y are added to its size, so the ramp extends past
@@ -814,6 +818,7 @@ Namespace Forms
                             Dim drawRect = New RectangleF(bottomRect.X, bottomRect.Y, bottomRect.Width + bottomRect.X, bottomRect.Height + bottomRect.Y)
                             MyDrawPathGradient(e.Graphics, drawRect, shape, work.BorderColorC, work.BorderColorD)
                         End If
+                        shape.Dispose()
                 End Select
 
                 ' マーク（●）
@@ -874,12 +879,14 @@ Namespace Forms
                                 e.Graphics.DrawPath(pen, shape)
                             End Using
                         End If
+                        shape.Dispose()
                     Case LabelFillModeList.WebGradation
                         Dim topRect = New RectangleF(fillRect.X, fillRect.Y, fillRect.Width, fillRect.Height / 2.0!)
                         Dim shape = SharedGraphics.CreatePathCircleRectRForTop(topRect, True)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorA, work.BackColorB)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectRForTop(topRect, False)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             Dim drawRect = New RectangleF(0, 0, topRect.Width + topRect.X, topRect.Height + topRect.Y)
@@ -890,15 +897,18 @@ Namespace Forms
                             bottomRect.Y = bottomRect.Y - 1
                             bottomRect.Height = bottomRect.Height + 1
                         End If
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectRForBottom(bottomRect, True)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorC, work.BackColorD)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectRForBottom(bottomRect, False)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             Dim drawRect = New RectangleF(bottomRect.X, bottomRect.Y, bottomRect.Width + bottomRect.X, bottomRect.Height + bottomRect.Y)
                             MyDrawPathGradient(e.Graphics, drawRect, shape, work.BorderColorC, work.BorderColorD)
                         End If
+                        shape.Dispose()
                 End Select
 
                 ' マーク（●）
@@ -957,12 +967,14 @@ Namespace Forms
                                 e.Graphics.DrawPath(pen, shape)
                             End Using
                         End If
+                        shape.Dispose()
                     Case LabelFillModeList.WebGradation
                         Dim topRect = New RectangleF(fillRect.X, fillRect.Y, fillRect.Width, fillRect.Height / 2.0!)
                         Dim shape = SharedGraphics.CreatePathCircleRectLRForTop(topRect, True)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorA, work.BackColorB)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectLRForTop(topRect, False)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             Dim drawRect = New RectangleF(0, 0, topRect.Width + topRect.X, topRect.Height + topRect.Y)
@@ -973,15 +985,18 @@ Namespace Forms
                             bottomRect.Y = bottomRect.Y - 1
                             bottomRect.Height = bottomRect.Height + 1
                         End If
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectLRForBottom(bottomRect, True)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorC, work.BackColorD)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathCircleRectLRForBottom(bottomRect, False)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             Dim drawRect = New RectangleF(bottomRect.X, bottomRect.Y, bottomRect.Width + bottomRect.X, bottomRect.Height + bottomRect.Y)
                             MyDrawPathGradient(e.Graphics, drawRect, shape, work.BorderColorC, work.BorderColorD)
                         End If
+                        shape.Dispose()
                 End Select
 
                 ' マーク（●）[L:LEFT]
@@ -1047,12 +1062,14 @@ Namespace Forms
                                 e.Graphics.DrawPath(pen, shape)
                             End Using
                         End If
+                        shape.Dispose()
                     Case LabelFillModeList.WebGradation
                         Dim topRect = New RectangleF(fillRect.X, fillRect.Y, fillRect.Width, fillRect.Height / 2)
                         Dim shape = SharedGraphics.CreatePathBevelRectForTop(topRect, True, Me.PatternCornerSizeA)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorA, work.BackColorB)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathBevelRectForTop(topRect, False, Me.PatternCornerSizeA)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             Dim drawRect = New RectangleF(0, 0, topRect.Width + topRect.X, topRect.Height + topRect.Y)
@@ -1063,15 +1080,18 @@ Namespace Forms
                             bottomRect.Y = bottomRect.Y - 1
                             bottomRect.Height = bottomRect.Height + 1
                         End If
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathBevelRectForBottom(bottomRect, True, Me.PatternCornerSizeA)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorC, work.BackColorD)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathBevelRectForBottom(bottomRect, False, Me.PatternCornerSizeA)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             Dim drawRect = New RectangleF(bottomRect.X, bottomRect.Y, bottomRect.Width + bottomRect.X, bottomRect.Height + bottomRect.Y)
                             MyDrawPathGradient(e.Graphics, drawRect, shape, work.BorderColorC, work.BorderColorD)
                         End If
+                        shape.Dispose()
                 End Select
 
                 ' 文字
@@ -1111,12 +1131,14 @@ Namespace Forms
                                 e.Graphics.DrawPath(pen, shape)
                             End Using
                         End If
+                        shape.Dispose()
                     Case LabelFillModeList.WebGradation
                         Dim topRect = New RectangleF(fillRect.X, fillRect.Y, fillRect.Width, fillRect.Height / 2.0!)
                         Dim shape = SharedGraphics.CreatePathRoundRectForTop(topRect, True, PatternCornerSizeA * 2)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorA, work.BackColorB)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathRoundRectForTop(topRect, False, PatternCornerSizeA * 2)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             Dim drawRect = New RectangleF(0, 0, topRect.Width + topRect.X, topRect.Height + topRect.Y)
@@ -1127,15 +1149,18 @@ Namespace Forms
                             bottomRect.Y = bottomRect.Y - 1
                             bottomRect.Height = bottomRect.Height + 1
                         End If
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathRoundRectForBottom(bottomRect, True, PatternCornerSizeA * 2)
                         ' 塗りつぶし
                         MyFillPathGradient(e.Graphics, shape, work.BackColorC, work.BackColorD)
                         ' 縁取り
+                        shape.Dispose()
                         shape = SharedGraphics.CreatePathRoundRectForBottom(bottomRect, False, PatternCornerSizeA * 2)
                         If Me.PatternBorderSizeA - 1 >= 0 Then
                             Dim drawRect = New RectangleF(bottomRect.X, bottomRect.Y, bottomRect.Width + bottomRect.X, bottomRect.Height + bottomRect.Y)
                             MyDrawPathGradient(e.Graphics, drawRect, shape, work.BorderColorC, work.BorderColorD)
                         End If
+                        shape.Dispose()
                 End Select
 
                 ' 文字
