@@ -370,7 +370,6 @@ Namespace Forms
             'エラーチェック処理のイベント
             Dim evArgs2 As New ErrorCheckedEventArgs
             RaiseEvent ErrorChecked(Me, evArgs2)
-            RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
 
             ' Messages added by ErrorChecked handlers are what make the check fail at this point.
             If evArgs2.ErrorMessage.Count > 0 Then
@@ -384,8 +383,10 @@ Namespace Forms
                 'エラープロバイダは苦肉の策で表示
                 MyForm.MyErrProvider.SetError(Me, _errorInfo(vbCrLf), _errorProviderSetting)
 
+                RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
                 Return False
             Else
+                RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
                 Return True
             End If
 
