@@ -62,7 +62,7 @@ Namespace Forms
             End Get
             Set(value As Boolean)
                 MyBase.Visible = value
-                OnEnabledAnyChanged(New EventArgs)
+                OnVisibleAnyChanged(New EventArgs)
             End Set
         End Property
 
