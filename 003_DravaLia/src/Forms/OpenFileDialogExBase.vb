@@ -308,7 +308,7 @@ Namespace Forms
 
             Select Case Me._filePathSaveDirMode
                 Case FilePathSaveDirModeList.Normal
-                    Return Path.GetFullPath(Me.FilePathSaveDir)
+                    Return Path.GetFullPath(If(Me.FilePathSaveDir = "", ".", Me.FilePathSaveDir))
                 Case FilePathSaveDirModeList.ApplicationData
                     myDir = Utility.SharedApplication.GetSpFolderApplicationData()
                 Case FilePathSaveDirModeList.LocalApplicationData
