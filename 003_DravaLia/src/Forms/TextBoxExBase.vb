@@ -234,7 +234,7 @@ Public Class TextBoxExBase
         End Get
         Set(value As Boolean)
             MyBase.Visible = value
-            OnEnabledAnyChanged(New EventArgs)
+            OnVisibleAnyChanged(New EventArgs)
         End Set
     End Property
 
@@ -1426,8 +1426,8 @@ Public Class TextBoxExBase
 
         ' Writing only on a real change keeps the re-entered OnTextChanged from converting again.
         If MyBase.Text <> str Then
-            ' カーソル位置を記録し後でそこへ戻る
-            Dim pos As Integer = Me.SelectionStart
+            ' カーソル位置を記録し、変換で増減した文字数だけずらして戻る
+            Dim pos As Integer = Me.SelectionStart + str.Length - MyBase.Text.Length
             MyBase.Text = str
             If 0 <= pos And pos <= Me.MaxLength Then
                 Me.SelectionStart = pos
@@ -1498,9 +1498,9 @@ Public Class TextBoxExBase
                 End If
 
                 ' 半角文字への自動変換実施
-                If str <> castStr Then
-                    ' The typed character is replaced in place, so the converted form is what gets
-                    ' inserted.
+                If str <> castStr AndAlso castStr.Length = 1 Then
+                    ' A single-character conversion replaces the typed character in place. A longer
+                    ' one is left to AutoCastTextChanged.
                     e.KeyChar = Char.Parse(castStr)
                 End If
             Case ErrorCheckTypeList.WideChar
@@ -1539,7 +1539,7 @@ Public Class TextBoxExBase
                 End If
 
                 ' 半角小文字文字への自動変換実施
-                If str <> castStr Then
+                If str <> castStr AndAlso castStr.Length = 1 Then
                     e.KeyChar = Char.Parse(castStr)
                 End If
             Case ErrorCheckTypeList.UpperNarrowChar
@@ -1557,7 +1557,7 @@ Public Class TextBoxExBase
                 End If
 
                 ' 半角大文字文字への自動変換実施
-                If str <> castStr Then
+                If str <> castStr AndAlso castStr.Length = 1 Then
                     e.KeyChar = Char.Parse(castStr)
                 End If
             Case ErrorCheckTypeList.DateYYYYMMDD, ErrorCheckTypeList.DateYYYYMM, ErrorCheckTypeList.DateYYMMDD, ErrorCheckTypeList.DateMMDD
@@ -1744,7 +1744,15 @@ Public Class TextBoxExBase
             ' 8 for DateYYYYMMDD.
             Dim msg1 As String = ""
             Dim msg2 As String = ""
-            Dim wLen As Integer = wText.Length
+            ' Separators added by the auto format are not counted against the edit length.
+            Dim wLenText As String = wText
+            Select Case Me.IsAutoFormat
+                Case AutoFormatList.ZipCode
+                    wLenText = SharedFormat.ZipUnF(wText)
+                Case AutoFormatList.DateYYYYMMDD, AutoFormatList.DateYYYYMM, AutoFormatList.DateYYMMDD, AutoFormatList.DateMMDD
+                    wLenText = wText.Replace("/", "")
+            End Select
+            Dim wLen As Integer = wLenText.Length
             ' 入力最大長の取得
             Dim maxLen As Integer = GetEditMaxLength()
 
@@ -1753,7 +1761,7 @@ Public Class TextBoxExBase
                 ' With IsMaxLengthSJis on, the length is counted in bytes by
                 ' SharedString.GetByteCount, and " Byte" is appended to the numbers in the
                 ' message.
-                wLen = SharedString.GetByteCount(wText)
+                wLen = SharedString.GetByteCount(wLenText)
                 msg2 = " Byte"
             End If
 
@@ -2421,6 +2429,8 @@ Public Class TextBoxExBase
                 Return Me.MaxLength
             Case AutoFormatList.Numeric
                 Dim mx As Integer = Me.MaxNumericSeisu
+                ' With MaxNumericSeisu at 0 the limit is taken as in UserFormat.
+                If mx = 0 Then Return If(_baseMaxLength = 0, Me.MaxLength, _baseMaxLength)
                 ' ToString関数で書式設定した時に一番長くなる文字列を作成する
                 mx += Me.MaxNumericSyosu                   ' 小数桁
                 ' For example, MaxNumericSeisu 7, MaxNumericSyosu 2 and IsNumericMinus on give 7 +
