@@ -117,8 +117,9 @@ Public Class ExportCsvWriter
         ' one row.
         Me._sWriter.WriteLine(Me._writeLineBuffer.ToString)
         Me.WriteRows += 1
+        Me._hasField = False
         If (Not (Me._writeLineBuffer.Length) = 0) Then
-            ' Clearing the buffer here makes the next record start without a leading delimiter.
+            ' Clearing the buffer here makes the next record start empty.
             Me._writeLineBuffer.Remove(0, Me._writeLineBuffer.Length)
         End If
     End Sub
@@ -127,11 +128,12 @@ Public Class ExportCsvWriter
     '* フィールドメンバーの追加（文字列）
     '**********************************************************************
     Public Overloads Sub WriteFieldAppend(ByRef value As String)
-        ' The delimiter depends on the buffer length. So with IsEncircle False, an empty first
-        ' field followed by "a" yields "a" instead of ",a".
-        If (Me._writeLineBuffer.Length > 0) Then
+        ' The delimiter depends on whether a field was already added to this record, so an empty
+        ' first field followed by "a" yields ",a".
+        If (Me._hasField) Then
             Me._writeLineBuffer.Append(Me._delimiter)
         End If
+        Me._hasField = True
         If (Me._isEncircle = False) Then
             ' Unquoted values are not escaped, so a delimiter or quote inside a value is written
             ' as is.
@@ -183,6 +185,7 @@ Public Class ExportCsvWriter
     Protected Friend Overrides Sub InitWrite()
         ' 基底クラスのメソッド呼び出し
         MyBase.InitWrite()
+        Me._hasField = False
         ' 出力レコードのクリア
         If (Not (Me._writeLineBuffer.Length) = 0) Then
             ' The base call has already reset WriteRows; this step drops any unfinished record.
@@ -239,6 +242,11 @@ Public Class ExportCsvWriter
     ''' This one buffer is reused for every record. Only WriteFieldEnd and InitWrite clear it.
     ''' </summary>
     Private _writeLineBuffer As New StringBuilder
+
+    ''' <summary>
+    ''' True once a field has been added to the current record.
+    ''' </summary>
+    Private _hasField As Boolean = False
 
 #End Region
 
