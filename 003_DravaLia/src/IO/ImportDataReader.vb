@@ -230,9 +230,8 @@ Namespace IO
             For i As Integer = 0 To _fieldSettingCtrl.Fields.Count - 1
                 With _fieldSettingCtrl.Fields(i)
                     Dim objPro As System.Reflection.PropertyInfo = objEntity.GetType.GetProperty(.FieldName)
-                    ' Dictionary.Add throws ArgumentException when two fields share a FieldName,
-                    ' fillers included.
-                    GetEntityPropertyInfoKey.Add(_fieldSettingCtrl.Fields(i).FieldName, objPro)
+                    ' Filler columns are keyed as "Filler" plus their index, as in _fieldSetting.
+                    GetEntityPropertyInfoKey.Add(If(.IsFiller, "Filler" & i.ToString, .FieldName), objPro)
                 End With
             Next
         End Function
@@ -388,8 +387,9 @@ Namespace IO
             Dim errCount As Integer = 0
             Dim i As Integer = 0
             For i = 0 To _fieldSettingCtrl.Fields.Count - 1
-                ' Every field is checked even after a failure, so each failing field records its
-                ' own error in one pass.
+                ' Every non-filler field is checked even after a failure, so each failing field
+                ' records its own error in one pass.
+                If _fieldSettingCtrl.Fields(i).IsFiller Then Continue For
                 If Not ErrorCheckField(row, _fieldSettingCtrl.Fields(i).FieldName) Then
                     errCount += 1
                 End If
@@ -1074,22 +1074,22 @@ Namespace IO
         Protected Sub FieldTrim(ByVal trimType As ImportDataSetting.FieldTrimType, ByRef iValue As String, ByRef eValue As String)
             Select Case trimType
                 Case ImportDataSetting.FieldTrimType.AllTrimEntity
-                    iValue = iValue.Trim(" "c).Trim("　"c)
-                    eValue = eValue.Trim(" "c).Trim("　"c)
+                    iValue = iValue.Trim(" "c, "　"c)
+                    eValue = eValue.Trim(" "c, "　"c)
                 Case ImportDataSetting.FieldTrimType.AllTrimStartEntity
-                    iValue = iValue.TrimStart(" "c).TrimStart("　"c)
-                    eValue = eValue.TrimStart(" "c).TrimStart("　"c)
+                    iValue = iValue.TrimStart(" "c, "　"c)
+                    eValue = eValue.TrimStart(" "c, "　"c)
                 Case ImportDataSetting.FieldTrimType.AllTrimEndEntity
-                    iValue = iValue.TrimEnd(" "c).TrimEnd("　"c)
-                    eValue = eValue.TrimEnd(" "c).TrimEnd("　"c)
+                    iValue = iValue.TrimEnd(" "c, "　"c)
+                    eValue = eValue.TrimEnd(" "c, "　"c)
                 ' The EditOnly variants trim only eValue, so the import value keeps the raw text
                 ' as read.
                 Case ImportDataSetting.FieldTrimType.EditTrimEntityOnly
-                    eValue = eValue.Trim(" "c).Trim("　"c)
+                    eValue = eValue.Trim(" "c, "　"c)
                 Case ImportDataSetting.FieldTrimType.EditTrimStartEntityOnly
-                    eValue = eValue.TrimStart(" "c).TrimStart("　"c)
+                    eValue = eValue.TrimStart(" "c, "　"c)
                 Case ImportDataSetting.FieldTrimType.EditTrimEndEntityOnly
-                    eValue = eValue.TrimEnd(" "c).TrimEnd("　"c)
+                    eValue = eValue.TrimEnd(" "c, "　"c)
                 Case Else
                     'Nothing
             End Select
