@@ -85,8 +85,15 @@ Public Class Worksheet
         End Get
     End Property
 
-    ''' <summary>All rows of the sheet, used or not.</summary>
-    Public ReadOnly Property Rows As New Rows
+    ''' <summary>The cells from the first to the last used row and column; A1 on an empty sheet.</summary>
+    Public ReadOnly Property UsedRange As Range
+        Get
+            Dim used As IXLRange = _sheet.RangeUsed()
+            If used Is Nothing Then Return New Range(_sheet, 1, 1, 1, 1)
+            Return New Range(_sheet, used.RangeAddress.FirstAddress.RowNumber, used.RangeAddress.FirstAddress.ColumnNumber,
+                             used.RangeAddress.LastAddress.RowNumber, used.RangeAddress.LastAddress.ColumnNumber)
+        End Get
+    End Property
 
     Public Function Cells(row As Integer, column As Integer) As Range
         Return New Range(_sheet, row, column, row, column)
@@ -101,11 +108,11 @@ End Class
 
 Public Class Rows
 
+    Friend Sub New(count As Integer)
+        Me.Count = count
+    End Sub
+
     Public ReadOnly Property Count As Integer
-        Get
-            Return XLHelper.MaxRowNumber
-        End Get
-    End Property
 
 End Class
 
@@ -118,6 +125,19 @@ Public Class Range
         _sheet = sheet
         Me.Row1 = row1 : Me.Col1 = col1 : Me.Row2 = row2 : Me.Col2 = col2
     End Sub
+
+    ''' <summary>The number of the range's first row.</summary>
+    Public ReadOnly Property Row As Integer
+        Get
+            Return Row1
+        End Get
+    End Property
+
+    Public ReadOnly Property Rows As Rows
+        Get
+            Return New Rows(Row2 - Row1 + 1)
+        End Get
+    End Property
 
     ''' <summary>
     ''' The cell values as an array indexed from 1 (rows, columns): Double, String, Boolean or Date;

@@ -110,6 +110,7 @@ Public Class Part3ImportTests
             Assert.Equal({"Cover", "Data"}, reader.GetWorksheetNames(f).ToArray)
             AddHandler reader.ExcelDataReading, Sub(s, e) e.IsReadEnd = (e.EntityForImport.Code = "")
             reader.Open(f, "Data")
+            Assert.Equal(4, reader.MaxSheetRows)
             Assert.False(reader.IsError())
             Assert.Equal(2, reader.ReadRows)
             Assert.Equal(" 山田 ", reader(1).Name)

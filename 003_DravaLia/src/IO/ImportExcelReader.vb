@@ -174,12 +174,15 @@ Public Class ImportExcelReader(Of readEntity As ImportDataExcelEntityBase)
 
     Private Sub SetMaxSheetRows()
         Dim excelRows As Object = Nothing
+        Dim usedRange As Object = Nothing
         Try
-            excelRows = _excelWorksheet.Rows
-            ' Rows.Count counts every row of the sheet, not only the used rows.
-            _maxSheetRows = excelRows.Count
+            usedRange = _excelWorksheet.UsedRange
+            excelRows = usedRange.Rows
+            ' The last used row is the first used row plus the used row count, less one.
+            _maxSheetRows = usedRange.Row + excelRows.Count - 1
         Finally
             DisposeComObject(excelRows)
+            DisposeComObject(usedRange)
         End Try
     End Sub
 
