@@ -42,9 +42,9 @@ Public Class SortBindingList(Of T)
         _sortProperty = prop
         _sortDirection = direction
 
-        ' ItemMoved tells bound controls to refresh after the reorder. Property and direction are
+        ' Reset tells bound controls to refresh after the reorder. Property and direction are
         ' stored even when no sort was applied.
-        OnListChanged(New ListChangedEventArgs(ListChangedType.ItemMoved, prop))
+        OnListChanged(New ListChangedEventArgs(ListChangedType.Reset, -1))
 
     End Sub
 
