@@ -94,8 +94,9 @@ Namespace Utility
                     prop = obj.GetType().GetProperty(name)
                 End If
                 ' The comparison uses the stored value's own Equals, so a boxed Integer 1 does not
-                ' match a Long 1. A property value of Nothing throws here.
-                If prop.GetValue(obj, Nothing).Equals(find) Then
+                ' match a Long 1. An element whose property value is Nothing is skipped.
+                Dim value As Object = prop.GetValue(obj, Nothing)
+                If value IsNot Nothing AndAlso value.Equals(find) Then
                     Return True
                 End If
             Next obj
