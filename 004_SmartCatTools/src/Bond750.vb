@@ -1,6 +1,7 @@
 Imports System.Configuration
 Imports System.IO
 Imports System.Net
+Imports System.Net.Sockets
 Imports System.Web.Script.Serialization
 Imports LorvaNex.LogWriterUtility
 Imports SmartCatTools.Entity.BoundaryEntity
@@ -171,6 +172,7 @@ Public Class Bond750
 
 		startY = e.RowBounds.Top + e.RowBounds.Height - 1
 		e.Graphics.DrawLine(pen, startX, startY, endX, startY)
+		pen.Dispose()
 
 	End Sub
 
@@ -184,11 +186,18 @@ Public Class Bond750
 
 	Private Sub btnRefresh_Click(sender As Object, e As EventArgs) Handles btnRefresh.Click
 
+		WriteNotice(dgvGaldenexHdImp, _galdenexHlJson)
+		WriteNotice(dgvSmartCatInfo, _smartCatJson)
+
 		'取得処理
 		fileTimeCheck()
 
 		'表示
 		ShowNoticeGrid()
+
+		'Json読み込み
+		ReadNotice(dgvGaldenexHdImp, _galdenexHlJson)
+		ReadNotice(dgvSmartCatInfo, _smartCatJson)
 
 	End Sub
 
@@ -404,7 +413,7 @@ Public Class Bond750
 
 		' MultiSelect is off, so SelectedRows(0) is the only selected row. The row index in e is
 		' not used.
-		If dgv.RowCount <> 0 AndAlso dgv.SelectedRows.Count >= 1 Then
+		If dgv.RowCount <> 0 AndAlso dgv.SelectedRows.Count >= 1 AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
 
 			Dim Column As String = dgv.Columns(e.ColumnIndex).Name.ToUpper
 
@@ -607,7 +616,7 @@ Public Class Bond750
 					response = DirectCast(httpRequest.GetResponse(), HttpWebResponse)
 
 					'取得したファイル作成日時を返す
-					If Not String.IsNullOrWhiteSpace(response.LastModified.ToString) Then
+					If Not String.IsNullOrWhiteSpace(response.Headers(HttpResponseHeader.LastModified)) Then
 						datCreateDate = response.LastModified
 					Else
 						'取得できない場合にエラー
@@ -618,14 +627,12 @@ Public Class Bond750
 
 				Catch ex As WebException
 
-					Dim strMsg As String = "A connection attempt failed because the connected party did not properly respond after a period of time, or established connection failed because connected host has failed to respond"
-
 					Select Case ex.Status
 						Case WebExceptionStatus.ReceiveFailure, WebExceptionStatus.KeepAliveFailure
 
 							If Not ex.InnerException Is Nothing _
-								AndAlso Not ex.InnerException.InnerException Is Nothing _
-								AndAlso ex.InnerException.InnerException.Message.ToString.Equals(strMsg, StringComparison.CurrentCultureIgnoreCase) Then
+								AndAlso TypeOf ex.InnerException.InnerException Is SocketException _
+								AndAlso CType(ex.InnerException.InnerException, SocketException).SocketErrorCode = SocketError.TimedOut Then
 								retryflg = True
 							End If
 						Case WebExceptionStatus.Timeout
@@ -707,13 +714,11 @@ Public Class Bond750
 
 				Catch ex As WebException
 
-					Dim strMsg As String = "A connection attempt failed because the connected party did not properly respond after a period of time, or established connection failed because connected host has failed to respond"
-
 					Select Case ex.Status
 						Case WebExceptionStatus.ReceiveFailure, WebExceptionStatus.KeepAliveFailure
 							If Not ex.InnerException Is Nothing _
-								AndAlso Not ex.InnerException.InnerException Is Nothing _
-								AndAlso ex.InnerException.InnerException.Message.ToString.Equals(strMsg, StringComparison.CurrentCultureIgnoreCase) Then
+								AndAlso TypeOf ex.InnerException.InnerException Is SocketException _
+								AndAlso CType(ex.InnerException.InnerException, SocketException).SocketErrorCode = SocketError.TimedOut Then
 								retryflg = True
 							End If
 						Case WebExceptionStatus.Timeout
