@@ -287,7 +287,7 @@ Partial Class BondC01S
         '
         Me.cmbProxy.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.SuggestAppend
         Me.cmbProxy.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.ListItems
-        Me.cmbProxy.ControlSetting.ViewItemName = "納品先敬称"
+        Me.cmbProxy.ControlSetting.ViewItemName = "プロキシ認証"
         Me.cmbProxy.DisplayMember = "Naiyo2Char"
         Me.cmbProxy.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbProxy.DropDownWidth = 250
