@@ -8,13 +8,14 @@ Public Class WkEntityNoticeURLList
         ' dataCount must be at least DataList.Count, or the loop below throws
         ' IndexOutOfRangeException. Extra slots stay Nothing. A dataCount of 0 gives an empty
         ' array.
-        ReDim Preserve _impDefine(dataCount - 1)
+        ReDim _impDefine(dataCount - 1)
 
         Dim i As Integer = 0
         For Each n As WkEntityNoticeURL In DataList
             _impDefine(i) = n
             i += 1
         Next
+        Return True
     End Function
 
     Public Function RetImpDefine() As List(Of WkEntityNoticeURL)
