@@ -210,8 +210,9 @@ Module MainModule
         End If
         If File.Exists(sharedInfo.GetAppConfigFilePath("noticeURL.config.xml")) = False Then
             If showMsg Then
-                LorvaNex.LogWriterUtility.LogLineError(String.Format("設定ファイルが不足しているため、起動できません。File：{0}", sharedInfo.GetAppConfigFilePath("noticeURL.config.xml")))
+                DravaLia.Forms.MessageBoxExBase.ShowWarning("設定ファイルが不足しているため、起動できません。（noticeURL.config.xml）")
             End If
+            LorvaNex.LogWriterUtility.LogLineError(String.Format("設定ファイルが不足しているため、起動できません。File：{0}", sharedInfo.GetAppConfigFilePath("noticeURL.config.xml")))
             Return False
         End If
         Return True
