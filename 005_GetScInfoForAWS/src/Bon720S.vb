@@ -40,12 +40,12 @@ Public Class Bon720S
 #Region "画面初期表示処理"
     Private Sub ControlInit()
 
-        ' Without a database connection, the proxy list is built locally with codes 0 to 4. Its
+        ' Without a database connection, the proxy list is built locally with codes 0 to 3. Its
         ' Naiyo1Char holds the code as text, to match the combo's ValueMember.
         If SharedInfo.MyDatabase Is Nothing Then
             Dim tmp As New List(Of Entity.DatabaseEntity.MHanyoMDbEntity)
 
-            For linect = 0 To 4
+            For linect = 0 To 3
                 Dim ent As New Entity.DatabaseEntity.MHanyoMDbEntity
                 With ent
                     .HanyoCode = "ASP_PROXY_AUTH_LIST"
@@ -135,9 +135,9 @@ Public Class Bon720S
 
     Private Sub GetInfoAuto_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' Only a completed save sets _runFlag to "1". The validation step wrote the typed values
-        ' into SharedInfo, so on close the DB fields are reset from the saved configuration. An
-        ' exception here is swallowed and the form still closes.
-        If _runFlag = "1" Then
+        ' into SharedInfo, so on close without a save the DB fields are reset from the saved
+        ' configuration. An exception here is swallowed and the form still closes.
+        If _runFlag <> "1" Then
             Try
                 '値書き直し
                 Dim getScf As Entity.WorkEntity.WkEntityScInfoConfigFile = SharedInfo.SetWkEntityScInfoConfigFile

@@ -134,7 +134,7 @@ Public Class GetScInfoForAWSTests
             End Sub)
         Assert.Equal({"指定されたフォルダが見つかりません。", "指定されたDBに接続できませんでした。設定内容を確認してください。",
                       "設定を更新します。" & vbNewLine & "実行してもよろしいですか？"}, msgs)
-        Assert.Equal({5, 4}, proxyItems)
+        Assert.Equal({4, 4}, proxyItems)
         Dim aws = Read(Of WkEntityAwsS3ConfigFile)("AwsS3ScInfoSetting.config.xml")
         Dim scinfo = Read(Of WkEntityScInfoConfigFile)("GetScInfoForAWS.config.xml")
         Assert.NotEqual("testing", aws.SecretKey)
