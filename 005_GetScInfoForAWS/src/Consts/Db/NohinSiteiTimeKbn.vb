@@ -291,7 +291,7 @@ Public Class NohinSiteiTimeKbn
     End Function
 
     ''' <summary>
-    ''' Takes the short Naiyo3Char when a master row is found. Otherwise it falls back to GetName.
+    ''' Takes the short Naiyo3Char when a master row is found. Otherwise it falls back to GetNameMini.
     ''' </summary>
     Public Shared Function GetNameMini(nohinSiteiTimeKbn As String, okurijoSyubetu As String) As String
         If nohinSiteiTimeKbn Is Nothing Then
@@ -312,7 +312,7 @@ Public Class NohinSiteiTimeKbn
         If dbEntity IsNot Nothing Then
             Return dbEntity.Naiyo3Char
         Else
-            Return GetName(nohinSiteiTimeKbn)
+            Return GetNameMini(nohinSiteiTimeKbn)
         End If
     End Function
 
