@@ -76,7 +76,7 @@ Public Class SyukaYoteiOutputType
     ''' FIXED_1220_UKETORISENTAKU "8".
     ''' </summary>
     Public Shared Function GetTypeList() As String()
-        Dim list(9) As String
+        Dim list(8) As String
         list(0) = "固定長1220形式"
         list(1) = "B2XML形式"
         list(2) = "固定長992形式"
