@@ -161,8 +161,8 @@ Module MainModule
 
         System.Windows.Forms.Application.EnableVisualStyles()
 
-        ' Exceptions escaping the form are logged as warnings and Main then returns normally,
-        ' without an exit code.
+        ' Exceptions escaping the form are logged as warnings; in automatic mode the process then
+        ' exits with code -1.
         Try
             Using frmMain As Bond720 = New Bond720()
                 frmMain._sysAuto = sysAuto
@@ -175,6 +175,10 @@ Module MainModule
         Catch ex As Exception
             Dim retHash As Hashtable = LogWriterUtility.LogAdd("管理情報収集エラー", ex.Message)
             LogWriterUtility.LogWarn("管理情報収集エラー", retHash)
+            If sysAuto = "1" Then
+                '中断終了
+                System.Environment.Exit(-1)
+            End If
         End Try
 
     End Sub
@@ -195,7 +199,7 @@ Module MainModule
             Dim sr As XmlSerializer = New XmlSerializer(GetType(WkEntityAwsS3ConfigFile))
 
             'ファイルを開く
-            Using fs As System.IO.FileStream = New System.IO.FileStream(settingFileXml, System.IO.FileMode.Open)
+            Using fs As System.IO.FileStream = New System.IO.FileStream(settingFileXml, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
 
                 'XMLファイルから読み込み、逆シリアル化する
                 config = CType(sr.Deserialize(fs), WkEntityAwsS3ConfigFile)
@@ -236,7 +240,7 @@ Module MainModule
             Dim sr As XmlSerializer = New XmlSerializer(GetType(WkEntityProxySettingFile))
 
             'ファイルを開く
-            Using fs As System.IO.FileStream = New System.IO.FileStream(settingFileXml, System.IO.FileMode.Open)
+            Using fs As System.IO.FileStream = New System.IO.FileStream(settingFileXml, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
 
                 'XMLファイルから読み込み、逆シリアル化する
                 config = CType(sr.Deserialize(fs), WkEntityProxySettingFile)
@@ -275,7 +279,7 @@ Module MainModule
             Dim sr As XmlSerializer = New XmlSerializer(GetType(WkEntityScInfoConfigFile))
 
             'ファイルを開く
-            Using fs As System.IO.FileStream = New System.IO.FileStream(settingFileXml, System.IO.FileMode.Open)
+            Using fs As System.IO.FileStream = New System.IO.FileStream(settingFileXml, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
 
                 'XMLファイルから読み込み、逆シリアル化する
                 config = CType(sr.Deserialize(fs), WkEntityScInfoConfigFile)
