@@ -297,6 +297,7 @@ Namespace Manager.DatabaseEntityManagerBase
             ' The pgpass file is written before psql starts and deleted after it exits. With -w,
             ' psql never prompts for a password, so the arguments carry none.
             Dim pgpassPath As String = PostgresUtility.OutputPgpass(SharedInfo)
+            Try
 
             ' psql is looked for in fixed folders in this order: 14, then 10, then unversioned.
             ' Otherwise it falls back to psql on the PATH.
@@ -338,10 +339,19 @@ Namespace Manager.DatabaseEntityManagerBase
                         LogWriterUtility.LogLineInfo(line)
                     End If
                 End While
+                line = proc.StandardError.ReadLine()
+                While line IsNot Nothing
+                    If Not String.IsNullOrEmpty(line) Then
+                        LogWriterUtility.LogLineInfo(line)
+                    End If
+                    line = proc.StandardError.ReadLine()
+                End While
                 proc.WaitForExit()
             End Using
 
-            PostgresUtility.DeletePgpass(pgpassPath)
+            Finally
+                PostgresUtility.DeletePgpass(pgpassPath)
+            End Try
 
             ' The count covers the whole table, including rows that were there before the load.
             Return ReadRecordCount("")
