@@ -16,7 +16,7 @@ Namespace Utility
             logMessage.AppendLine("[ トレース情報 ]")
 
             ' スタックトレースの抽出
-            Dim tsTraceInfo As String = ex.StackTrace.ToString
+            Dim tsTraceInfo As String = If(ex.StackTrace, String.Empty)
             Dim strTemp As String() = Regex.Split(tsTraceInfo, vbCrLf)
             For i As Integer = 0 To strTemp.Length - 1
                 logMessage.AppendLine(strTemp(i).Trim)
