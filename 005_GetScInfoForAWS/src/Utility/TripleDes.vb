@@ -10,8 +10,8 @@ Namespace Utility
                                 ByVal outName As String, _
                                 ByVal tdesKey As Byte(), _
                                 ByVal tdesIV As Byte())
-            Dim fsIn As New FileStream(inName, FileMode.Open, FileAccess.Read)
-            Dim fsEncrypted As New FileStream(outName, FileMode.OpenOrCreate, FileAccess.Write)
+            Using fsIn As New FileStream(inName, FileMode.Open, FileAccess.Read), _
+                  fsEncrypted As New FileStream(outName, FileMode.OpenOrCreate, FileAccess.Write)
             fsEncrypted.SetLength(0)
 
             Dim bytBuffer(100) As Byte
@@ -34,6 +34,7 @@ Namespace Utility
             csEncrypt.Close()
             fsIn.Close()
             fsEncrypted.Close()
+            End Using
         End Sub
 
         Public Shared Sub DecryptData(
@@ -42,8 +43,8 @@ Namespace Utility
                           ByVal tdesKey As Byte(),
                           ByVal tdesIV As Byte())
 
-            Dim fsIn As New FileStream(inName, FileMode.Open, FileAccess.Read)
-            Dim fsDecripted As New FileStream(outName, FileMode.OpenOrCreate, FileAccess.Write)
+            Using fsIn As New FileStream(inName, FileMode.Open, FileAccess.Read),
+                  fsDecripted As New FileStream(outName, FileMode.OpenOrCreate, FileAccess.Write)
             fsDecripted.SetLength(0)
 
             Dim bytBuffer(100) As Byte
@@ -65,6 +66,7 @@ Namespace Utility
             csDecrypt.Close()
             fsIn.Close()
             fsDecripted.Close()
+            End Using
         End Sub
 
         Public Shared Function GetTDesKey() As Byte()
@@ -108,8 +110,8 @@ Namespace Utility
 
             Dim result As String = ""
 
-            tdesKey = GetTDesKey()
-            tdesIV = GetTDesIV()
+            If tdesKey Is Nothing Then tdesKey = GetTDesKey()
+            If tdesIV Is Nothing Then tdesIV = GetTDesIV()
 
             Dim byteData() As Byte = System.Text.Encoding.UTF8.GetBytes(inValue)
 
@@ -149,8 +151,8 @@ Namespace Utility
 
             Dim result As String = ""
 
-            tdesKey = GetTDesKey()
-            tdesIV = GetTDesIV()
+            If tdesKey Is Nothing Then tdesKey = GetTDesKey()
+            If tdesIV Is Nothing Then tdesIV = GetTDesIV()
 
             Dim lenInValue = CInt(inValue.Length / 2)
             Dim byteData(lenInValue - 1) As Byte
