@@ -99,7 +99,7 @@ Public Class Bond803
             LorvaNex.LogWriterUtility.LogInfo("バックアップを行います。", lHt)
             DbBackUp()
         ElseIf Me.rdoProcTypeRestore.Checked = True Then
-            Dim openForm As New Bond901 With {
+            Using openForm As New Bond901 With {
                 .SharedInfo = SharedInfo
             }
             openForm.ShowDialog()
@@ -113,6 +113,7 @@ Public Class Bond803
 
                 DbRestore()
             End If
+            End Using
 
         ElseIf Me.rdoProcTypeGather.Checked = True Then
             LorvaNex.LogWriterUtility.LogInfo("データベースの不要領域の回収とデータベースの解析を行っています。")
