@@ -89,6 +89,8 @@ Public Class LHanyoMDbManager(Of entityType As {New, Intfs.DatabaseEntity.ILHany
             Lac.InsertLHanyoM(AfeterEntity, "0", "1")
         End If
 
+        Return True
+
     End Function
     ''' <summary>
     ''' 共通マスタの更新追加
@@ -111,6 +113,8 @@ Public Class LHanyoMDbManager(Of entityType As {New, Intfs.DatabaseEntity.ILHany
             ' Status "1" marks the after image; status "0" above marks the before image.
             Lac.InsertLHanyoM(afterEntity, "1", "1")
         End If
+
+        Return True
 
     End Function
     ''' <summary>
@@ -141,6 +145,8 @@ Public Class LHanyoMDbManager(Of entityType As {New, Intfs.DatabaseEntity.ILHany
             Lac.InsertLHanyoM(afterList, "1", "1")
         End If
 
+        Return True
+
     End Function
     ''' <summary>
     ''' 共通マスタの更新追加
@@ -157,6 +163,8 @@ Public Class LHanyoMDbManager(Of entityType As {New, Intfs.DatabaseEntity.ILHany
             ' A deletion records only the before image, with change type "2" and status "0".
             Lac.InsertLHanyoM(beforeEntity, "2", "0")
         End If
+
+        Return True
 
     End Function
     ''' <summary>
