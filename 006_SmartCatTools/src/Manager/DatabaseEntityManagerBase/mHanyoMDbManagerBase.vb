@@ -442,22 +442,24 @@ Public Class MHanyoMDbManagerBase(Of entityType As {New, IMHanyoMDbEntity}) _
         End With
 
         Dim line As String
-        Using p As Process = Process.Start(unloadStartInfo)
-            ' Only standard error is read, line by line, while psql runs, and non-empty lines go
-            ' to the log. The exit code is not checked, so a failed copy shows only in the log and
-            ' in the returned count.
-            While p.HasExited = False
-                line = p.StandardError.ReadLine()
-                If String.IsNullOrEmpty(line) = False Then
-                    LorvaNex.LogWriterUtility.LogLineInfo(line)
-                End If
-            End While
-            p.WaitForExit()
-        End Using
-
-        ' The value returned by OutputPgpass is handed back here. This call runs only after psql
-        ' has exited.
-        Call PostgresUtility.DeletePgpass(pgpassSv)
+        Try
+            Using p As Process = Process.Start(unloadStartInfo)
+                ' Only standard error is read, line by line, until it ends, and non-empty lines go
+                ' to the log. The exit code is not checked, so a failed copy shows only in the log and
+                ' in the returned count.
+                While p.StandardError.EndOfStream = False
+                    line = p.StandardError.ReadLine()
+                    If String.IsNullOrEmpty(line) = False Then
+                        LorvaNex.LogWriterUtility.LogLineInfo(line)
+                    End If
+                End While
+                p.WaitForExit()
+            End Using
+        Finally
+            ' The value returned by OutputPgpass is handed back here. This call runs after psql
+            ' has exited, or after starting or reading it has failed.
+            Call PostgresUtility.DeletePgpass(pgpassSv)
+        End Try
 
         Return ReadRecordCount()
     End Function
