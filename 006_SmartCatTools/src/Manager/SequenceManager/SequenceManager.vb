@@ -193,10 +193,10 @@ Public Class SequenceManager
         ' relkind 'S' limits the match to sequences, so a table or view of the same name does not
         ' count.
         sql.AddSqlLine("    cls.relkind = 'S'")
-        ' Only the sequence name is lowercased, matching how PostgreSQL stores unquoted
-        ' identifiers. The schema name is compared as given.
+        ' Both the sequence name and the schema name are lowercased, matching how PostgreSQL
+        ' stores unquoted identifiers.
         sql.AddSqlLine("AND cls.relname = '" & relname.ToLower.Replace("'", "''") & "'")
-        sql.AddSqlLine("AND nsp.nspname = '" & nspname.Replace("'", "''") & "'")
+        sql.AddSqlLine("AND nsp.nspname = '" & nspname.ToLower.Replace("'", "''") & "'")
 
         Using dr As AbstractDataReader = MyDatabase.ExecuteReader(sql.ToSql, DbExecuteMode.System)
 
