@@ -16,8 +16,8 @@ Public Class TripleDes
     Public Shared Sub EncryptData(ByVal inName As String, ByVal outName As String, ByVal tdesKey() As Byte, ByVal tdesIV() As Byte)
 
         'Create the file streams to handle the input and output files.
-        Dim fin As New FileStream(inName, FileMode.Open, FileAccess.Read)
-        Dim fout As New FileStream(outName, FileMode.OpenOrCreate, FileAccess.Write)
+        Using fin As New FileStream(inName, FileMode.Open, FileAccess.Read)
+        Using fout As New FileStream(outName, FileMode.OpenOrCreate, FileAccess.Write)
         fout.SetLength(0)
 
         'Create variables to help with read and write.
@@ -29,7 +29,7 @@ Public Class TripleDes
         Dim tdes As New TripleDESCryptoServiceProvider
 
         'Create a CryptoStream using the FileStream and the passed key and initialization vector (IV).
-        Dim encStream As New CryptoStream(fout, tdes.CreateEncryptor(tdesKey, tdesIV), CryptoStreamMode.Write)
+        Using encStream As New CryptoStream(fout, tdes.CreateEncryptor(tdesKey, tdesIV), CryptoStreamMode.Write)
 
         'Read from the input file, then encrypt and write to the output file.
         Console.WriteLine("Encrypting...")
@@ -43,6 +43,9 @@ Public Class TripleDes
         encStream.Close()
         fin.Close()
         fout.Close()
+        End Using
+        End Using
+        End Using
 
     End Sub
 
@@ -56,8 +59,8 @@ Public Class TripleDes
     ''' <remarks>ただし、inName=ciphertext.tdesencrypted、tdesKey=inFileKey を指定したツールで作成したもの、tdesIV=inFileIV を指定したツールで作成したもの を使用する事</remarks>
     Public Shared Sub DecryptData(ByVal inName As String, ByVal outName As String, ByVal tdesKey() As Byte, ByVal tdesIV() As Byte)
         'Create the file streams to handle the input and output files.
-        Dim fin As New FileStream(inName, FileMode.Open, FileAccess.Read)
-        Dim fout As New FileStream(outName, FileMode.OpenOrCreate, FileAccess.Write)
+        Using fin As New FileStream(inName, FileMode.Open, FileAccess.Read)
+        Using fout As New FileStream(outName, FileMode.OpenOrCreate, FileAccess.Write)
         fout.SetLength(0)
 
         'Create variables to help with read and write.
@@ -69,7 +72,7 @@ Public Class TripleDes
         Dim tdes As New TripleDESCryptoServiceProvider
 
         'Create a CryptoStream using the FileStream and the passed key and initialization vector (IV).
-        Dim encStream As New CryptoStream(fout, tdes.CreateDecryptor(tdesKey, tdesIV), CryptoStreamMode.Write)
+        Using encStream As New CryptoStream(fout, tdes.CreateDecryptor(tdesKey, tdesIV), CryptoStreamMode.Write)
 
         'Read from the input file, then decrypt and write to the output file.
         Console.WriteLine("Decrypting...")
@@ -83,6 +86,9 @@ Public Class TripleDes
         encStream.Close()
         fin.Close()
         fout.Close()
+        End Using
+        End Using
+        End Using
     End Sub
 
     ''' <summary>
@@ -128,8 +134,8 @@ Public Class TripleDes
     Public Shared Function EncryptString(ByVal inValue As String, Optional ByVal tdesKey() As Byte = Nothing, Optional ByVal tdesIV() As Byte = Nothing) As String
         Dim result As String = ""
 
-        tdesKey = GetTDesKey()
-        tdesIV = GetTDesIV()
+        tdesKey = If(tdesKey, GetTDesKey())
+        tdesIV = If(tdesIV, GetTDesIV())
 
         Dim sourceBytes As Byte() = Encoding.UTF8.GetBytes(inValue)
 
@@ -169,8 +175,8 @@ Public Class TripleDes
     Public Shared Function DecryptString(ByVal inValue As String, Optional ByVal tdesKey() As Byte = Nothing, Optional ByVal tdesIV() As Byte = Nothing) As String
         Dim result As String = ""
 
-        tdesKey = GetTDesKey()
-        tdesIV = GetTDesIV()
+        tdesKey = If(tdesKey, GetTDesKey())
+        tdesIV = If(tdesIV, GetTDesIV())
 
         Dim sourceLen As Integer = CInt(inValue.Length / 2)
         Dim sourceBytes(0 To sourceLen - 1) As Byte
