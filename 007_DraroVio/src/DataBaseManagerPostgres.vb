@@ -98,11 +98,9 @@ Public Class DataBaseManagerPostgres
     ''' </summary>
     Protected Overrides Sub OnSave(savepointName As String)
         If IsTransaction Then
-            If _savepoints.IndexOf(savepointName) > 0 Then
-                Dim sqlBuilder As New SqlBuilder
-                sqlBuilder.Clear()
-                sqlBuilder.AddSqlLine("RELEASE SAVEPOINT " & savepointName)
-                OnExecuteNonQuery(sqlBuilder.ToSql, DbExecuteMode.MODE_SINGLE_SQL)
+            If _savepoints.IndexOf(savepointName) >= 0 Then
+                ' Released the way Save names it, so the quoted name matches.
+                _trn.Release(savepointName)
                 _savepoints.Remove(savepointName)
             End If
             _trn.Save(savepointName)
