@@ -30,6 +30,7 @@ Public Class DataPreloadReaderPostgres
     ''' connection is then free for other commands while this reader is in use.
     ''' </summary>
     Public Sub New(reader As NpgsqlDataReader)
+        Try
         If reader.Read Then
             Me._PreloadedData.Add(New Dictionary(Of String, Object))
 
@@ -53,9 +54,11 @@ Public Class DataPreloadReaderPostgres
                 End With
             Loop
         End If
-        ' The Npgsql reader is closed even when there are no rows.
-        reader.Close()
-        reader.Dispose()
+        Finally
+            ' The Npgsql reader is closed even when there are no rows.
+            reader.Close()
+            reader.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
