@@ -739,7 +739,7 @@ Namespace Forms
                     SetFieldRH(writer, .NiTodokesakiEmailSyubetu, 1)
 
                     '1-39	05	-	04.選択受取指定メールメッセージ	SentakuUketoriSiteiEmailMessage	40		●上少17	●下少22	X(148)	1
-                    SetFieldRH(writer, .NiTodokesakiMessage, 148)
+                    SetFieldRBH(writer, .NiTodokesakiMessage, 148)
 
                     '1-40	06	-	99.予備１	Filler1	41	53			X(15)	1
                     SetFieldRH(writer, .Yobi4, 15)
@@ -751,16 +751,16 @@ Namespace Forms
                     SetFieldRH(writer, .NiTodokesakiHomeZipNo, 7)
 
                     '1-43	09	-	-	02.自宅住所1	JitakuAddr1	44		●上少10	　	X(8)	1
-                    SetFieldRH(writer, .NiTodokesakiHomeAddr1, 8)
+                    SetFieldRBH(writer, .NiTodokesakiHomeAddr1, 8)
 
                     '1-44	0A	-	-	03.自宅住所2	JitakuAddr2	45		●上少10	　	X(24)	1
-                    SetFieldRH(writer, .NiTodokesakiHomeAddr2, 24)
+                    SetFieldRBH(writer, .NiTodokesakiHomeAddr2, 24)
 
                     '1-45	0B	-	-	04.自宅住所3	JitakuAddr3	46		●上少10	　	X(32)	1
-                    SetFieldRH(writer, .NiTodokesakiHomeAddr3, 32)
+                    SetFieldRBH(writer, .NiTodokesakiHomeAddr3, 32)
 
                     '1-46	0C	-	-	05.自宅住所4	JitakuAddr4	47		●上少10	　	X(32)	1
-                    SetFieldRH(writer, .NiTodokesakiHomeAddr4, 32)
+                    SetFieldRBH(writer, .NiTodokesakiHomeAddr4, 32)
 
                     '1-47	0D	-	-	06.連携管理番号	RenkeiKanriNo	48				X(50)	1
                     SetFieldRH(writer, .RenkeiKanriNo, 50)
