@@ -72,10 +72,10 @@ Public Class ServiceTests
             New TimeRow With {.AcceptDate = "2024/01/01", .SiwakeCodeTq = "0222222", .SiwakeCodeMl = "M2"},
             New TimeRow With {.AcceptDate = "2023/01/01", .SiwakeCodeTq = "0111111", .SiwakeCodeMl = "M1"},
             New TimeRow With {.AcceptDate = "2025/01/01", .SiwakeCodeTq = "0333333", .SiwakeCodeMl = "M3"}}
-        ' The code orders by AcceptDate and takes the first row on or before the date.
-        Assert.Same(rows(1), YtcMasterPack.RaedPostEntity(rows, "2024/06/01"))
-        Assert.Equal("0111111", YtcMasterPack.RaedPostSiwakeCodeTq(rows, "2024/06/01"))
-        Assert.Equal("M1", YtcMasterPack.RaedPostSiwakeCodeMl(rows, "2024/06/01"))
+        ' The row in effect is the one with the latest AcceptDate on or before the date.
+        Assert.Same(rows(0), YtcMasterPack.RaedPostEntity(rows, "2024/06/01"))
+        Assert.Equal("0222222", YtcMasterPack.RaedPostSiwakeCodeTq(rows, "2024/06/01"))
+        Assert.Equal("M2", YtcMasterPack.RaedPostSiwakeCodeMl(rows, "2024/06/01"))
         Assert.Equal("", YtcMasterPack.RaedPostSiwakeCodeTq(rows, "2022/12/31"))
         Assert.Null(YtcMasterPack.RaedTimeEntity(New List(Of TimeRow), "2024/06/01"))
     End Sub

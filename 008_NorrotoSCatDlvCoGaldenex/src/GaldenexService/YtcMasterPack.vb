@@ -14,8 +14,8 @@ Namespace GaldenexService
             If entitys Is Nothing OrElse entitys.Count = 0 Then Return Nothing
 
             ' AcceptDate and trgDate are compared as strings, so both need the same fixed-width
-            ' date format. First takes the smallest AcceptDate among the matches.
-            Dim orderEntity = From m As listType In entitys Where m.AcceptDate <= trgDate Order By m.AcceptDate
+            ' date format. First takes the largest AcceptDate among the matches.
+            Dim orderEntity = From m As listType In entitys Where m.AcceptDate <= trgDate Order By m.AcceptDate Descending
 
             If orderEntity.Any = False Then Return Nothing
             Return orderEntity.First
@@ -46,7 +46,7 @@ Namespace GaldenexService
         Public Shared Function RaedTimeEntity(Of listType As IYPackTimeEntity)(ByVal entitys As List(Of listType), ByVal trgDate As String) As listType
             If entitys Is Nothing OrElse entitys.Count = 0 Then Return Nothing
 
-            Dim orderEntity = From m As listType In entitys Where m.AcceptDate <= trgDate Order By m.AcceptDate
+            Dim orderEntity = From m As listType In entitys Where m.AcceptDate <= trgDate Order By m.AcceptDate Descending
             If orderEntity.Any = False Then Return Nothing
             Return orderEntity.First
         End Function
