@@ -26,8 +26,12 @@ Public Class YtcTQManager
             Return False
         End If
 
-        ' If the first 11 characters are not numeric, CreateTQCheckDigit throws, so this method
-        ' raises a BaseException instead of returning False.
+        ' If the first 11 characters are not numeric, CreateTQCheckDigit would throw, so this
+        ' method returns False before calling it.
+        Dim seqNumber As Int64
+        If Int64.TryParse(tqNumber.Substring(0, 11), seqNumber) = False Then
+            Return False
+        End If
         Dim strCkDigit = CreateTQCheckDigit(tqNumber)
         If tqNumber.Substring(11, 1) <> strCkDigit Then
             Return False
