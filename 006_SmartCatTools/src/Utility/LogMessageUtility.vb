@@ -45,7 +45,7 @@ Public Class LogMessageUtility
         sb.AppendLine()
 
         sb.AppendLine("[ トレース情報 ]")
-        Dim strErrTrace() As String = Regex.Split(ex.StackTrace.ToString, vbCrLf)
+        Dim strErrTrace() As String = Regex.Split(If(ex.StackTrace, String.Empty), vbCrLf)
         For i As Integer = 0 To strErrTrace.Length - 1
             sb.AppendLine(strErrTrace(i).Trim)
         Next
