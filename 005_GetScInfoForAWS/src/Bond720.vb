@@ -207,7 +207,7 @@ Public Class Bond720
     End Sub
 
     Private Function ReadXml(Of T)(ByVal filePath As String) As T
-        Using fs As New FileStream(filePath, FileMode.Open)
+        Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read, FileShare.Read)
             Return CType(New XmlSerializer(GetType(T)).Deserialize(fs), T)
         End Using
     End Function

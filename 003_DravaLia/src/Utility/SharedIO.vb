@@ -51,7 +51,7 @@ Namespace Utility
             Dim xSer As New Xml.Serialization.XmlSerializer(stype)
 
             ' 　処理開始
-            Using fs As New FileStream(fname, FileMode.Open)
+            Using fs As New FileStream(fname, FileMode.Open, FileAccess.Read, FileShare.Read)
                 ' FileMode.Open throws when the file is missing. The result is typed Object, so
                 ' callers cast it to stype.
                 retObj = xSer.Deserialize(fs)
