@@ -314,10 +314,12 @@ Namespace Utility
                 End With
                 strArgsPsql.ToString()
 
-                Call execShell(wkPathAOS, strArgsPsql.ToString, outFilename)
-
-                'pgpass.confの再構築
-                PostgresUtility.DeletePgpass(pgPassFullPath)
+                Try
+                    Call execShell(wkPathAOS, strArgsPsql.ToString, outFilename)
+                Finally
+                    'pgpass.confの再構築
+                    PostgresUtility.DeletePgpass(pgPassFullPath)
+                End Try
 
                 zreslt = True
 
