@@ -66,7 +66,7 @@ Namespace Forms
         End Function
 
         <System.ComponentModel.Browsable(True)> _
-        <System.ComponentModel.DefaultValue(False)> _
+        <System.ComponentModel.DefaultValue(CType(Nothing, Object))> _
         <System.ComponentModel.Description("From入力時にToが空欄ならばFromの入力内容をセットします。")> _
         <System.ComponentModel.Category("Extend - 初期化")> _
         Public Property ControlFromToTarget() As TextBoxEx

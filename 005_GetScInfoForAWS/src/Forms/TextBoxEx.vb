@@ -58,7 +58,7 @@ Namespace Forms
         ''' From入力状態の場合にフォーカスを失う時ににToに値をコピーする
         ''' </summary>
         <Browsable(True)> _
-<DefaultValue(False)> _
+<DefaultValue(CType(Nothing, Object))> _
 <Description("From入力時にToが空欄ならばFromの入力内容をセットします。")> _
 <Category("Extend - 初期化")> _
         Public Property ControlFromToTarget() As TextBoxEx
