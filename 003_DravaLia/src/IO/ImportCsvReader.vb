@@ -232,6 +232,7 @@ Public Class ImportCsvReader(Of readEntity As ImportDataCsvEntityBase)
                         ' Fields.Count are not read by this loop.
                         For i As Integer = 0 To Me.FieldSettingCtrl.Fields.Count - 1
                             Dim field As ImportDataField = Me.FieldSettingCtrl.Fields(i)
+                            If field.IsFiller Then Continue For
                             Dim readField As String = values(i)
                             Dim editField As String = readField
 

@@ -230,6 +230,7 @@ Public Class ImportExcelReader(Of readEntity As ImportDataExcelEntityBase)
 
                             For fldNo As Integer = 1 To Me.FieldSettingCtrl.Fields.Count
                                 Dim fInst As ImportDataField = Me.FieldSettingCtrl.Fields(fldNo - 1)
+                                If fInst.IsFiller Then Continue For
                                 Dim rv As String = ""
                                 ' Empty cells come back as Nothing and are stored as "".
                                 If readColValues(rowIdx, fldNo) IsNot Nothing Then
