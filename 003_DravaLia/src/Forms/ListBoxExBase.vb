@@ -493,7 +493,7 @@ Namespace Forms
 
             '一致する要素を検索
             Dim a = From x In Me.Items _
-                    Where p.GetValue(x, Nothing).Equals(key) _
+                    Where Object.Equals(p.GetValue(x, Nothing), key) _
                     Select Me.Items.IndexOf(x)
 
             ' The query is enumerated twice, once for Count and once for First. Among duplicate
