@@ -27,9 +27,17 @@ Public Class DataReaderPostgres
     Public Sub New(reader As NpgsqlDataReader)
         Me._pgReader = reader
 
-        For i As Integer = 0 To _pgReader.FieldCount - 1
-            _itemKeyList.Add(reader.GetName(i), reader.GetName(i))
-        Next
+        Try
+            For i As Integer = 0 To _pgReader.FieldCount - 1
+                _itemKeyList.Add(reader.GetName(i), reader.GetName(i))
+            Next
+        Catch
+            ' A duplicate column name throws here; the Npgsql reader is closed so the connection
+            ' stays usable.
+            reader.Close()
+            reader.Dispose()
+            Throw
+        End Try
     End Sub
 
     ''' <summary>
