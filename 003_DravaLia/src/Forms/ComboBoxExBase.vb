@@ -792,10 +792,9 @@ Namespace Forms
             End If
 
             ' ErrorChecked is raised only after the built-in checks pass. Messages that handlers
-            ' add are placed on the error provider after ErrorCheckResult has already been raised.
+            ' add are placed on the error provider before ErrorCheckResult is raised.
             Dim eChecked As New ErrorCheckedEventArgs
             RaiseEvent ErrorChecked(Me, eChecked)
-            RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
 
             If (eChecked.ErrorMessage.Count > 0) Then
                 For Each msg As String In eChecked.ErrorMessage
@@ -803,6 +802,7 @@ Namespace Forms
                 Next
                 ' ToString(vbCrLf) puts each message on its own line in the error tip.
                 MyForm.MyErrProvider.SetError(Me, _errorInfo.ToString(vbCrLf), _errorProviderSetting)
+                RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
                 Return False
             End If
             ' The value is saved only after every check passes, so a failed entry never overwrites
@@ -810,6 +810,7 @@ Namespace Forms
             If (IsControlValueManagement) Then
                 ControlValueWrite()
             End If
+            RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
             Return True
         End Function
 

@@ -294,8 +294,6 @@ Namespace Forms
 
             'ErrorCheckedイベント
             RaiseEvent ErrorChecked(Me, myErrorCheckedEventArgs)
-            'ErrorCheckResultイベント
-            RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
 
             ' Messages added by ErrorChecked handlers turn a passing check into a failure.
             If myErrorCheckedEventArgs.ErrorMessage.Count > 0 Then
@@ -304,8 +302,11 @@ Namespace Forms
                     _errorInfo.AddError(errMsg)
                 Next
                 MyForm.MyErrProvider.SetError(Me, _errorInfo(vbCrLf), _errorProviderSetting)
+                'ErrorCheckResultイベント
+                RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
                 Return False
             End If
+            RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
             Return True
         End Function
 

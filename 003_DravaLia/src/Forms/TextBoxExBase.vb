@@ -910,12 +910,9 @@ Public Class TextBoxExBase
         '処理完了のEventを発生させる
         Dim iced As ErrorCheckedEventArgs = New ErrorCheckedEventArgs
         ' ErrorChecked handlers can add messages to iced.ErrorMessage, and any message makes the
-        ' whole check fail. ErrorCheckResult is raised next, before those messages are copied into
-        ' ErrorInfo, so its handlers do not see them.
+        ' whole check fail. ErrorCheckResult is raised after those messages are copied into
+        ' ErrorInfo, so its handlers see them.
         RaiseEvent ErrorChecked(Me, iced)
-
-        ' 処理結果を返す
-        RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
 
         ' 異常が検出された場合は
         If iced.ErrorMessage.Count > 0 Then
@@ -925,6 +922,8 @@ Public Class TextBoxExBase
             Next
             Me.MyForm.MyErrProvider.SetError(Me, _errorInfo(vbCrLf), _errorProviderSetting)
 
+            ' 処理結果を返す
+            RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
             Return False
         End If
 
@@ -933,6 +932,7 @@ Public Class TextBoxExBase
 
         ' Every path that returns True saves the value when IsControlValueManagement is on. No
         ' path that returns False does.
+        RaiseEvent ErrorCheckResult(Me, New ErrorCheckResultEventArgs(Me))
         Return True
     End Function
 
