@@ -135,9 +135,9 @@ Namespace Forms
 
         Dim linkColumn As DataGridViewColumn.DataGridViewTextBoxColumnExBase = Me.Columns(column.LinkTextColumnName)
 
-        ' The combo value is cast to String, so a combo linked to text must hold string values. An
-        ' empty or missing value returns False and leaves the text cell untouched.
-        If cell.Value Is Nothing OrElse DirectCast(cell.Value, String).Length = 0 Then
+        ' The combo value is converted to String. An empty, missing or DBNull value returns False
+        ' and leaves the text cell untouched.
+        If cell.Value Is Nothing OrElse Convert.ToString(cell.Value).Length = 0 Then
           Return False
 
         ElseIf cell.Value.Equals(Me(column.LinkTextColumnName, cell.RowIndex).Value) = True Then

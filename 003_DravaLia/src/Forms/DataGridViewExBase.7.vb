@@ -339,9 +339,9 @@ Partial Public Class DataGridViewExBase
     Private Sub AutoFormatEnter(ByVal colText As DataGridViewTextBoxColumnExBase, ByVal col As Integer, ByVal row As Integer)
         If colText.IsAutoFormat <> DataGridViewTextBoxColumnExBase.AutoFormatList.None _
                 AndAlso Not Me(col, row).Value Is Nothing _
-                AndAlso DirectCast(Me(col, row).Value, String).Length <> 0 Then
+                AndAlso Convert.ToString(Me(col, row).Value).Length <> 0 Then
 
-            Dim dgvValue As String = DirectCast(Me(col, row).Value, String)
+            Dim dgvValue As String = Convert.ToString(Me(col, row).Value)
             Select Case colText.IsAutoFormat
                 Case DataGridViewTextBoxColumnExBase.AutoFormatList.PadZero
                     If SharedCheck.IsNumber(dgvValue) AndAlso dgvValue.Length > 1 Then
@@ -375,9 +375,9 @@ Partial Public Class DataGridViewExBase
     Private Sub AutoFormatLeave(ByVal colText As DataGridViewTextBoxColumnExBase, ByVal col As Integer, ByVal row As Integer)
         If colText.IsAutoFormat <> DataGridViewTextBoxColumnExBase.AutoFormatList.None _
                 AndAlso Not Me(col, row).Value Is Nothing _
-                AndAlso DirectCast(Me(col, row).Value, String).Length <> 0 Then
+                AndAlso Convert.ToString(Me(col, row).Value).Length <> 0 Then
 
-            Dim dgvValue As String = DirectCast(Me(col, row).Value, String)
+            Dim dgvValue As String = Convert.ToString(Me(col, row).Value)
             Select Case colText.IsAutoFormat
                 Case DataGridViewTextBoxColumnExBase.AutoFormatList.PadZero
                     If SharedCheck.IsNumber(dgvValue) Then
