@@ -15,6 +15,11 @@ Public Class ScAwsFormTests
         Assert.Equal({Done}, msgs)
         Assert.Equal("0", rv)
         Assert.Equal({"data/a.csv"}, Keys(bucket))
+        ' A key ending in "/" names the same folder, not the bucket root.
+        Dim bucket2 = NewBucket()
+        msgs = RunForm(Sub(f) Fill(f, bucket2, "data/", {"rdbUpLoad"}, "txtUpLoadFile", file), rv)
+        Assert.Equal({Done}, msgs)
+        Assert.Equal({"data/a.csv"}, Keys(bucket2))
     End Sub
 
     <Fact>
@@ -28,6 +33,11 @@ Public Class ScAwsFormTests
         Assert.Equal({Done}, msgs)
         Assert.True(File.Exists(Path.Combine(dl, "pack.zip")))
         Assert.Equal("あいう", File.ReadAllText(Path.Combine(dl, "pack", "日本語.txt")))
+        ' A key ending in "/" names the same folder.
+        dl = Path.Combine(NewFolder(), "dl")
+        msgs = RunForm(Sub(f) Fill(f, bucket, "data/", {"rdbDownLoad", "rdbFile"}, "txtDownLoadFolder", dl, "txtDownLoadFileName", "pack.zip"), rv)
+        Assert.Equal({Done}, msgs)
+        Assert.True(File.Exists(Path.Combine(dl, "pack.zip")))
     End Sub
 
     <Fact>
@@ -74,28 +84,34 @@ Public Class ScAwsFormTests
 
     <Fact>
     Public Sub CommandLineUploadExitsWithTheReturnValue()
-        Dim bucket = NewBucket(), file = NewFile("a.csv", "1,2"), before = X11.Windows()
+        Dim bucket = NewBucket(), file = NewFile("a.csv", "1,2")
         Dim exe = GetType(Sc_Aws.ScAws).Assembly.Location
-        Using p = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" 1 testing testing {bucket} data ""{file}""") With {.UseShellExecute = False})
-            ' The run starts at Load. Its message box is closed first, then the form, as a user
-            ' does. A message box is a named window of the form's own X client (the top bits of a
-            ' window id); the program's hidden windows have no name.
-            Dim sawBox = False
-            For i = 1 To 120
-                If p.WaitForExit(500) Then Exit For
-                Dim wins = X11.Windows().Where(Function(w) w.Value <> "" AndAlso Not before.ContainsKey(w.Key)).ToList()
-                Dim frm = wins.FirstOrDefault(Function(w) w.Value = "AWS設定").Key
-                If frm = IntPtr.Zero Then Continue For
-                Dim boxes = wins.Where(Function(w) w.Key <> frm AndAlso w.Key.ToInt64() >> 21 = frm.ToInt64() >> 21).ToList()
-                sawBox = sawBox OrElse boxes.Count > 0
-                For Each w In If(boxes.Count > 0 OrElse Not sawBox, boxes, wins.Where(Function(x) x.Key = frm))
-                    X11.Close(w.Key)
+        Dim run = Function(b As String) As Integer
+            Dim before = X11.Windows()
+            Using p = Process.Start(New ProcessStartInfo("mono", $"""{exe}"" 1 testing testing {b} data ""{file}""") With {.UseShellExecute = False})
+                ' The run starts at Load. Its message box is closed first, then the form, as a user
+                ' does. A message box is a named window of the form's own X client (the top bits of a
+                ' window id); the program's hidden windows have no name.
+                Dim sawBox = False
+                For i = 1 To 120
+                    If p.WaitForExit(500) Then Exit For
+                    Dim wins = X11.Windows().Where(Function(w) w.Value <> "" AndAlso Not before.ContainsKey(w.Key)).ToList()
+                    Dim frm = wins.FirstOrDefault(Function(w) w.Value = "AWS設定").Key
+                    If frm = IntPtr.Zero Then Continue For
+                    Dim boxes = wins.Where(Function(w) w.Key <> frm AndAlso w.Key.ToInt64() >> 21 = frm.ToInt64() >> 21).ToList()
+                    sawBox = sawBox OrElse boxes.Count > 0
+                    For Each w In If(boxes.Count > 0 OrElse Not sawBox, boxes, wins.Where(Function(x) x.Key = frm))
+                        X11.Close(w.Key)
+                    Next
                 Next
-            Next
-            If Not p.WaitForExit(0) Then p.Kill() : p.WaitForExit()
-            Assert.True(sawBox)
-            Assert.Equal(0, p.ExitCode)
-        End Using
+                If Not p.WaitForExit(0) Then p.Kill() : p.WaitForExit()
+                Assert.True(sawBox)
+                Return p.ExitCode
+            End Using
+        End Function
+        Assert.Equal(0, run(bucket))
         Assert.Equal({"data/a.csv"}, Keys(bucket))
+        ' A bucket that does not exist fails the run, and the exit code says so.
+        Assert.Equal(1, run("scaws-no-such-bucket"))
     End Sub
 End Class
