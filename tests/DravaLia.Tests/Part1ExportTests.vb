@@ -35,6 +35,16 @@ Public Class Part1ExportTests
         End Using
         Assert.Equal({"""a""""b"",""12""", "日本" & vbTab & "1.5"}, System.IO.File.ReadAllLines(file, SJis))
         Assert.Equal(SJis.GetBytes("日本"), System.IO.File.ReadAllBytes(file).Skip(12).Take(4).ToArray())
+
+        ' unquoted, an empty first field still takes its place
+        Using w As New DravaLia.IO.ExportCsvWriter With {.IsEncircle = False}
+            w.Open(file, False)
+            w.WriteFieldAppend("")
+            w.WriteFieldAppend("a")
+            w.WriteFieldEnd()
+            w.Close()
+        End Using
+        Assert.Equal({",a"}, System.IO.File.ReadAllLines(file, SJis))
     End Sub
 
     <Fact>

@@ -376,6 +376,11 @@ Public Class Part2FormTests
                 Assert.True(grid.RowRemoveCurrent(True))
             End Using
             Assert.Equal("C", grid(1, 1).Value)
+            ' with events off, "No" still keeps the row
+            Using New ModalCloser("No")
+                Assert.False(grid.RowRemoveAt(1, True, False))
+            End Using
+            Assert.Equal("C", grid(1, 1).Value)
 
             ' CSV export through the save dialog, then the completion message
             System.IO.Directory.CreateDirectory(root)

@@ -123,6 +123,31 @@ Public Class Part2InputTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TypedKeysAreConvertedAndKept()
+        Dim txt = NewText("txt")
+        txt.ErrorCheckType = TextBoxExBase.ErrorCheckTypeList.NarrowChar
+        txt.IsAutoCast = True
+        Dim cmb As New ComboBoxExBase With {.Name = "cmb", .DropDownStyle = ComboBoxStyle.DropDown}
+        Dim f = ShowForm(txt, cmb)
+        ' a typed character arrives as WM_CHAR at the focused control
+        Dim type = Sub(c As Control, keys As String)
+                       f.ActiveControl = c
+                       For Each ch In keys
+                           Dim m = Message.Create(c.Handle, &H102, New IntPtr(AscW(ch)), IntPtr.Zero)
+                           GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, New Object() {m})
+                       Next
+                   End Sub
+        Try
+            type(txt, "ガ1")
+            Assert.Equal("ｶﾞ1", txt.Text)
+            type(cmb, "a1")
+            Assert.Equal("a1", cmb.Text)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
     Public Class Item
         Public Property Code As String
         Public Property Name As String
