@@ -74,6 +74,9 @@ Public Class DataBaseManagerPostgresTests
                 Assert.Null(r.ItemIntNull("qty"))
                 Assert.False(r.Read())
             End Using
+            ' Duplicate column names throw, and the connection stays usable for the next command.
+            Assert.Throws(Of ArgumentException)(Function() _db.ExecuteReader("Select code As x, qty As x From t007_item", DbExecuteMode.MODE_SINGLE_SQL))
+            Assert.Equal(2, Count("True"))
         Next
     End Sub
 
@@ -113,6 +116,27 @@ Public Class DataBaseManagerPostgresTests
                 Assert.False(r.Read())
             End Using
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavingAgainReplacesTheSavepoint()
+        ' Each UseSave statement saves the same savepoint again.
+        _db.BeginTransaction()
+        For Each code In {"A", "B"}
+            _db.UseSave = True
+            _db.ExecuteNonQuery("Update t007_item Set qty = 1 Where code = '" & code & "'", DbExecuteMode.MODE_SINGLE_SQL)
+        Next
+        _db.Commit()
+        Assert.Equal(2, Count("qty = 1"))
+        _db.BeginTransaction()
+        For Each code In {"A", "B"}
+            _db.Save("sp1")
+            _db.ExecuteNonQuery("Delete From t007_item Where code = '" & code & "'", DbExecuteMode.MODE_SINGLE_SQL)
+        Next
+        ' A second save under the same name replaces the first, so one release leaves none behind.
+        _db.ExecuteNonQuery("Release Savepoint sp1", DbExecuteMode.MODE_SINGLE_SQL)
+        Assert.Equal("3B001", Assert.Throws(Of PostgresException)(Sub() _db.Rollback("sp1")).SqlState)
+        _db.Rollback()
     End Sub
 
     <Fact>

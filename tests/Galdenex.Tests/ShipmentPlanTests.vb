@@ -53,6 +53,17 @@ Public Class ShipmentPlanTests
             ' Mail block of the second record: notice flag "2" is written as used ("1"), mail kind "" as PC ("1").
             Assert.Equal("1", Text(b, 1222 + 604, 1))
             Assert.Equal("1", Text(b, 1222 + 665, 1))
+            ' Receive-selection layout "8": full-width message and home address keep 1220 bytes + CRLF.
+            Dim r8 = Record(w, "8", "A3")
+            r8.NiTodokesakiMessage = "お届け前にご連絡ください"
+            r8.NiTodokesakiHomeAddr1 = "東京都"
+            r8.NiTodokesakiHomeAddr2 = "千代田区丸の内"
+            r8.NiTodokesakiHomeAddr3 = "一丁目１番１号"
+            r8.NiTodokesakiHomeAddr4 = "丸の内ビル"
+            Assert.True(w.CreateShipmentPlanFile(New List(Of ShipmentPlanEntity) From {r8}, f1220))
+            b = File.ReadAllBytes(f1220)
+            Assert.Equal(1222, b.Length)
+            Assert.Equal("東京都" & Space(2) & "千代田区丸の内" & Space(10), Text(b, 837, 32))
 
             ' 992 layout: 992 bytes, no line end.
             w.SyukaYoteiStrkKbn = "2"
