@@ -102,6 +102,17 @@ Namespace MyApplication
             End Get
         End Property
 
+        ''' <summary>
+        ''' ProKey as the folder part of an object key: it ends in "/" whether or not ProKey does,
+        ''' and is "" when ProKey is empty.
+        ''' </summary>
+        Public ReadOnly Property ProKeyFolder() As String
+            Get
+                If String.IsNullOrEmpty(_proKey) Then Return ""
+                Return If(_proKey.EndsWith("/"), _proKey, _proKey & "/")
+            End Get
+        End Property
+
         Public Property BlnS3ClientDispose() As Boolean
             Set(value As Boolean)
                 _blnS3ClientDispose = value

@@ -75,7 +75,7 @@ Namespace Utility
                 ' The key is ProKey and the file name joined by "/", e.g. ProKey "data" and
                 ' "a.csv" give "data/a.csv". With an empty ProKey the bare name is the key.
                 If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
-                    strAwsFls = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/") & strAwsFls
+                    strAwsFls = _sharedInfo_Connection.ProKeyFolder & strAwsFls
                 End If
 
                 ' A Nothing or empty list is taken as the object being absent, so a missing file
@@ -152,7 +152,7 @@ Namespace Utility
 
                 ' strAwsFls stays "" when ProKey is empty, so each key is then the bare file name.
                 If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
-                    strAwsFls = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/")
+                    strAwsFls = _sharedInfo_Connection.ProKeyFolder
                 End If
 
                 ' Files are checked and downloaded one at a time in list order. The first absent
@@ -223,7 +223,7 @@ Namespace Utility
                 'AWS上に該当ファイルがあるかをチェックする
                 Dim strAwsFileName As String = DownLoadFileName
                 If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
-                    strAwsFileName = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/") & DownLoadFileName
+                    strAwsFileName = _sharedInfo_Connection.ProKeyFolder & DownLoadFileName
                 End If
                 ' The check runs before GetObject, so an absent key never reaches the GetObject
                 ' call.
@@ -408,9 +408,8 @@ Namespace Utility
                             ' path, e.g. "data/sub/a.csv" with ProKey "data" gives "sub/a.csv"
                             ' under SaveFoloer.
                             Dim targetFS As String = s3O.Key
-                            If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
-                                Dim prefix As String = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/")
-                                If targetFS.StartsWith(prefix, StringComparison.Ordinal) Then targetFS = targetFS.Substring(prefix.Length)
+                            If targetFS.StartsWith(_sharedInfo_Connection.ProKeyFolder, StringComparison.Ordinal) Then
+                                targetFS = targetFS.Substring(_sharedInfo_Connection.ProKeyFolder.Length)
                             End If
 
                             Dim localPath As String = Path.Combine(SaveFoloer, targetFS)

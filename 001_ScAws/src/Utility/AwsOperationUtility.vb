@@ -52,7 +52,7 @@ Namespace Utility
                 ' Same key rule as upload and download: ProKey "data" and "a.csv" give
                 ' "data/a.csv", and an empty ProKey leaves the bare name.
                 If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
-                    strAwsFileName = _sharedInfo_Connection.ProKey & If(_sharedInfo_Connection.ProKey.EndsWith("/"), "", "/") & strFilName
+                    strAwsFileName = _sharedInfo_Connection.ProKeyFolder & strFilName
                 End If
                 Dim DeleteObjectRequest As New DeleteObjectRequest
 

@@ -65,7 +65,7 @@ Namespace Utility
 
                 Dim strAwsFileName As String = strFileName
                 If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
-                    strAwsFileName = If(_sharedInfo_Connection.ProKey.EndsWith("/"), _sharedInfo_Connection.ProKey, _sharedInfo_Connection.ProKey & "/") & strFileName
+                    strAwsFileName = _sharedInfo_Connection.ProKeyFolder & strFileName
                 End If
 
                 Dim PutObjectRequest As New PutObjectRequest()
@@ -148,7 +148,7 @@ Namespace Utility
 
                 Dim strAwsFileName As String = strFileName
                 If Not String.IsNullOrEmpty(_sharedInfo_Connection.ProKey) Then
-                    strAwsFileName = If(_sharedInfo_Connection.ProKey.EndsWith("/"), _sharedInfo_Connection.ProKey, _sharedInfo_Connection.ProKey & "/") & strFileName
+                    strAwsFileName = _sharedInfo_Connection.ProKeyFolder & strFileName
                 End If
 
                 ''アップロードする
