@@ -48,8 +48,9 @@ Friend Module Helper
         End Using
     End Sub
 
+    ''' <summary>A new folder whose name has a space, as install and data paths often do.</summary>
     Function NewFolder() As String
-        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "getinfo-" & Guid.NewGuid().ToString("N"))).FullName
+        Return Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "getinfo " & Guid.NewGuid().ToString("N"))).FullName
     End Function
 
     ''' <summary>The three settings files for the bucket and data folder; each change is "Element=value".</summary>

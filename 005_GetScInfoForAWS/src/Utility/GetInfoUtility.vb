@@ -156,7 +156,7 @@ Namespace Utility
                 Call WriteText(outFileName, "■■■ ファイルコピー ■■■　【" & wkFilename & " → " & outFolderName & "】" & vbNewLine)
 
                 'コピーの呼出し
-                Call execShell("xcopy", wkFilename & " " & ocWorkDir & "  /Y", outFileName)
+                Call execShell("xcopy", """" & wkFilename & """ """ & ocWorkDir & """  /Y", outFileName)
 
                 Call WriteText(outFileName, "■■■ 　終　了　　 ■■■" & vbNewLine)
 
@@ -263,7 +263,8 @@ Namespace Utility
 
 
                 strZipFullPath = Path.Combine(Path.GetDirectoryName(WorkFolder), Path.GetFileName(WorkFolder) & ".lzh")
-                execShell("lha32", "a " & strZipFullPath & " -x -r " & WorkFolder & Path.DirectorySeparatorChar, "")
+                ' The folder's quote closes before its separator: a backslash before a quote would escape it.
+                execShell("lha32", "a """ & strZipFullPath & """ -x -r """ & WorkFolder & """" & Path.DirectorySeparatorChar, "")
             End If
 
             Return strZipFullPath
@@ -310,7 +311,7 @@ Namespace Utility
                     .Append("-d " & SharedInfo.DbName)
                     .Append(" ")
 
-                    .Append("-L " & Path.Combine(WorkFolder, outFilename))
+                    .Append("-L """ & Path.Combine(WorkFolder, outFilename) & """")
                 End With
                 strArgsPsql.ToString()
 
