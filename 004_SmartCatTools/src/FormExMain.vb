@@ -75,9 +75,6 @@ Public Class FormExMain
 
         End If
 
-        ' This resets any value set through SetVisibleSearchButton before load. Set the property
-        ' after load to show the hint.
-        _SearchButtonVisible = False
         'プロパティのフラグに従い、表示/非表示状態を変える
         SetSearchControl()
 
