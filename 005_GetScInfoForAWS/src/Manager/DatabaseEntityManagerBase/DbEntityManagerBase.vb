@@ -98,10 +98,10 @@ Namespace Manager.DatabaseEntityManagerBase
             value = value.Replace("%", escapeChar & "%")
             value = value.Replace("_", escapeChar & "_")
             If prefixMatch Then
-                value = "%" & value
+                value = value & "%"
             End If
             If suffixMatch Then
-                value = value & "%"
+                value = "%" & value
             End If
 
             Return value

@@ -114,13 +114,13 @@ Public MustInherit Class DbEntityManagerBase(Of entityType)
 
             ' 前方一致
             If prefixMatch Then
-                ' prefixMatch puts % at the start. With defaults, "10%_a" becomes "%10\%\_a%".
+                ' prefixMatch puts % at the end. With defaults, "10%_a" becomes "%10\%\_a%".
                 ' Null or empty input is returned unchanged, without wildcards.
-                value = "%" & value
+                value &= "%"
             End If
             ' 後方一致
             If suffixMatch Then
-                value &= "%"
+                value = "%" & value
             End If
         End If
 
